@@ -725,22 +725,6 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub zoomin()
-
-        ' The check runs before dividing, so the rate can end just under 0.01. For example, 0.011
-        ' becomes about 0.0079.
-        If pzoom_ratee < 0.01 Then Exit Sub
-        pzoom_ratee = pzoom_ratee / 1.4
-
-    End Sub
-
-    Private Sub zoomout()
-
-        ' Zooming out has no limit. In and out share the factor 1.4, so one step each way returns
-        ' to the same rate.
-        pzoom_ratee = pzoom_ratee * 1.4
-
-    End Sub
 
 End Class
 End Namespace

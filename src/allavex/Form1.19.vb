@@ -327,7 +327,7 @@ Partial Public Class Form1
         Return fish
     End Function
 
-    Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button40.Click
+    Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button40.Click, Button16.Click
         If fields_svr_disabledd = True Then Exit Sub
         If cb_mode.SelectedIndex < 0 Then Exit Sub
 

@@ -162,7 +162,7 @@ Partial Public Class Form1
         update_map_menus()
     End Sub
 
-    Private Sub ZoomObjectToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZoomObjectToolStripMenuItem.Click
+    Private Sub ZoomObjectToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZoomObjectToolStripMenuItem.Click, Button27.Click
 
         update_map_menus()
         zoom_object()
@@ -538,7 +538,7 @@ Partial Public Class Form1
     ''' before the content, and the content before the aux buttons. Aux option codes: 1 adds, 2
     ''' copies, 3 sets to the column total + 1.
     ''' </summary>
-    Private Sub epb_event(ByVal xpoz As Integer, ByVal ypoz As Integer, ByVal dub_clik As Boolean)
+    Friend Sub epb_event(ByVal xpoz As Integer, ByVal ypoz As Integer, ByVal dub_clik As Boolean)
         Dim i As Integer
         Dim p3 As Drawing.Point
         p3 = New Drawing.Point(xpoz, ypoz)
@@ -726,6 +726,7 @@ Partial Public Class Form1
 
         If data_count <> index_vals_count Then
             MsgBox("error count")
+            unlock_it()
             Exit Sub
         End If
 
@@ -742,6 +743,7 @@ Partial Public Class Form1
         For loop_index_val = 0 To data_count - 1
             If cp_vals(loop_index_val) = "i3gz83jfV7HHH" Then
                 MsgBox("error")
+                unlock_it()
                 Exit Sub
 
             End If

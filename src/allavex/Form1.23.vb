@@ -99,7 +99,7 @@ Partial Public Class Form1
 
 
 
-    Private Sub ToolStripMenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem18.Click
+    Private Sub ToolStripMenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem18.Click, map_ml_fin_but.Click
         close_shape()
     End Sub
 

@@ -532,6 +532,8 @@ Partial Public Class Form1
             do_a_message(6, 0, "", True)
             Return False
         End If
+        ' The database starts like a field settings file, three header lines and the template.
+        load_template(sus, False)
         Return True
     End Function
 

@@ -148,15 +148,6 @@ Partial Public Class Form1
     End Sub
 
 
-    Friend Sub reset_dxf_countz()
-        ' Only the counters are zeroed. The arrays keep their size, and the counts mark how many
-        ' entries are valid.
-        lipod_xy_stak_totall = 0
-        lipod_rz_stak_total = 0
-        ReDim lipstat(0)
-        lipoo_total = 0
-        lipoo_text_total = 0
-    End Sub
 
 
     ' SOO - we are loading the GIS maps here.
@@ -273,23 +264,6 @@ Partial Public Class Form1
     End Function
 
 
-    Friend Function send_xyz_ix(ByVal xi As Double, ByVal yi As Double) As Integer
-
-        ' The array grows 1000 slots at a time, once the next index reaches the upper bound. For
-        ' example, a total of 999 with an upper bound of 999 becomes an upper bound of 1999 before
-        ' writing slot 999.
-        If lipod_xy_stak.GetUpperBound(1) <= lipod_xy_stak_totall Then
-            ReDim Preserve lipod_xy_stak(1, lipod_xy_stak_totall + 1000)
-        End If
-
-        lipod_xy_stak(0, lipod_xy_stak_totall) = xi
-        lipod_xy_stak(1, lipod_xy_stak_totall) = yi
-        lipod_xy_stak_totall = lipod_xy_stak_totall + 1
-        ' Returns the index just written, so the caller can find this pair later.
-        send_xyz_ix = lipod_xy_stak_totall - 1
-
-
-    End Function
 
 
 

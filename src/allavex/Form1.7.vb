@@ -21,7 +21,9 @@ Partial Public Class Form1
         Else
             result &= "AfLa: <2014" & nl
         End If
-        last_access = IO.File.GetLastAccessTime(Environment.SystemDirectory)
+        ' Mono leaves SystemDirectory empty, which GetLastAccessTime refuses; with the separator it
+        ' is the root folder there and the same folder on Windows.
+        last_access = IO.File.GetLastAccessTime(Environment.SystemDirectory & IO.Path.DirectorySeparatorChar)
         If last_access.Year >= 2014 Then
             result &= "SdLa: " & str_to_kate(kate_to_str(last_access)) & nl
         Else
@@ -243,60 +245,6 @@ Partial Public Class Form1
         kate_unlokk = True
         dsp_titty("")
         Return ""
-    End Function
-    ''' <summary>
-    ''' Checks run in order and the first match wins; codes not listed, including negative ones,
-    ''' give black.
-    ''' </summary>
-    Friend Function get_col_from_cad(kol As Integer) As Integer
-        If kol <= 0 Then Return Color.Black.ToArgb
-        If kol = 1 Then Return Color.Red.ToArgb
-        If kol = 2 Then Return Color.Yellow.ToArgb
-        If kol = 3 Then Return Color.Green.ToArgb
-        If kol = 4 Then Return Color.Cyan.ToArgb
-        If kol = 5 Then Return Color.Blue.ToArgb
-        If kol = 6 Then Return Color.Magenta.ToArgb
-        If kol = 7 Then Return Color.Black.ToArgb
-        If kol = 10 Then Return Color.Red.ToArgb
-        If kol = 210 Then Return Color.Magenta.ToArgb
-        If kol = 220 Then Return Color.Magenta.ToArgb
-        If kol = 230 Then Return Color.Magenta.ToArgb
-        If kol = 240 Then Return Color.Magenta.ToArgb
-        If kol = 250 Then Return Color.Gray.ToArgb
-        If kol = 251 Then Return Color.Gray.ToArgb
-        If kol = 8 Then Return Color.DarkGray.ToArgb
-        If kol = 252 Then Return Color.DarkGray.ToArgb
-        If kol = 253 Then Return Color.DarkGray.ToArgb
-        If kol = 9 Then Return Color.LightGray.ToArgb
-        If kol = 254 Then Return Color.LightGray.ToArgb
-        If kol = 255 Then Return Color.LightGray.ToArgb
-        If kol = 10 Then Return Color.Red.ToArgb
-        If kol = 30 Then Return Color.Orange.ToArgb
-        If kol = 20 Then Return Color.DarkOrange.ToArgb
-        If kol = 40 Then Return Color.Orange.ToArgb
-        If kol = 50 Then Return Color.Yellow.ToArgb
-        If kol = 82 Then Return Color.DarkGreen.ToArgb
-        If kol = 84 Then Return Color.DarkGreen.ToArgb
-        If kol = 92 Then Return Color.DarkGreen.ToArgb
-        If kol = 86 Then Return Color.DarkGreen.ToArgb
-        If kol = 88 Then Return Color.DarkGreen.ToArgb
-        If kol = 94 Then Return Color.DarkGreen.ToArgb
-        If kol = 96 Then Return Color.DarkGreen.ToArgb
-        If kol = 98 Then Return Color.DarkGreen.ToArgb
-        If kol = 12 Then Return Color.RosyBrown.ToArgb
-        If kol = 22 Then Return Color.Brown.ToArgb
-        If kol = 34 Then Return Color.Brown.ToArgb
-        If kol = 14 Then Return Color.Chocolate.ToArgb
-        If kol = 24 Then Return Color.Chocolate.ToArgb
-        If kol = 32 Then Return Color.SandyBrown.ToArgb
-        If kol = 200 Then Return Color.Purple.ToArgb
-        If kol = 202 Then Return Color.Purple.ToArgb
-        If kol = 204 Then Return Color.Purple.ToArgb
-        If kol = 214 Then Return Color.Purple.ToArgb
-        If kol = 212 Then Return Color.Purple.ToArgb
-        If kol = 222 Then Return Color.Purple.ToArgb
-        If kol = 224 Then Return Color.Purple.ToArgb
-        Return Color.Black.ToArgb
     End Function
     Friend Function deco_rekie(ByVal jag As String, ByVal doing_install As Boolean, ByVal alerti As Boolean) As String
         temp_kate = ""

@@ -215,7 +215,7 @@ Partial Public Class Form1
             If map_dxf_statas = True Then
                 If dxf_map_pathh <> "" Then
                     If File.Exists(dxf_map_pathh) Then
-
+                        If changez_map AndAlso do_yesno_box("mve_map", "") AndAlso save_true_mapdata(dxf_map_pathh) Then changez_map = False
                     End If
                 End If
             End If

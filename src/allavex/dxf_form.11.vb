@@ -448,6 +448,8 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
         boun_boxx_dspit = False
         boun_boxx_markit = False
         boun_box = False
+        ' The main window is told of a changed map, which it offers to save with the database.
+        If mapa_changes = True Then changez_map = True
         mapa_changes = False
 
     End Sub

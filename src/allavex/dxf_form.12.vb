@@ -2,8 +2,6 @@ Namespace allavex
 Partial Class dxf_form
     Inherits System.Windows.Forms.Form
 
-    Private boun_boxx_dspit As Boolean
-    Private boun_boxx_markit As Boolean
 
     Private Sub Button22_Click(sender As System.Object, e As System.EventArgs) Handles Button22.Click
         ' With no entities loaded, zoom and pan controls do nothing.
@@ -217,8 +215,11 @@ doplace_holder:
         For b = 0 To lipoo_total - 1
             o1 = ""
             If liplayy(b) = current_nlayers Then
+                ' Labels are placed from the entity's first stack slot, or a circle's centre.
+                xx2 = lipod_xy_stak(0, lipodixx(b)) : yy2 = lipod_xy_stak(1, lipodixx(b))
                 If lipkode(b) = 10 Then
                     If o1 <> "" Then o1 += spacs
+                    xx2 = lipod_xy_stak(0, lipodixx(b) + 1) : yy2 = lipod_xy_stak(1, lipodixx(b) + 1)
                 End If
                 'get outer name
                 tp = ""
@@ -229,10 +230,12 @@ doplace_holder:
                     If liplayy(a) = current_nlayers Then GoTo gobb
                     If nlayers_stata(liplayy(a)) = False Then GoTo gobb
                     If lipkode(a) <> 63 Then GoTo gobb
+                    xx1 = lipod_xy_stak(0, lipodixx(a) + 2) : yy1 = lipod_xy_stak(1, lipodixx(a) + 2)
                     xx1 = Math.Abs(xx2 - xx1)
                     yy1 = Math.Abs(yy2 - yy1)
                     If xx1 <> 7 Then GoTo gobb
                     If yy1 <> 0.5 Then GoTo gobb
+                    tp = Trim(lipod_texti(lipod_xy_stak(0, lipodixx(a) + 1)))
                     Exit For
 gobb:
                 Next a
@@ -245,10 +248,12 @@ gobb:
                     If liplayy(a) = current_nlayers Then GoTo gobbb
                     If nlayers_stata(liplayy(a)) = False Then GoTo gobbb
                     If lipkode(a) <> 63 Then GoTo gobbb
+                    xx1 = lipod_xy_stak(0, lipodixx(a) + 2) : yy1 = lipod_xy_stak(1, lipodixx(a) + 2)
                     xx1 = Math.Abs(xx2 - xx1)
                     yy1 = Math.Abs(yy2 - yy1)
                     If xx1 <> 7 Then GoTo gobbb
                     If yy1 <> 1 Then GoTo gobbb
+                    tp = Trim(lipod_texti(lipod_xy_stak(0, lipodixx(a) + 1)))
                     Exit For
 gobbb:
                 Next a
@@ -463,7 +468,7 @@ gonn:
         sfd.FileName = ""
         sfd.InitialDirectory = ""
         sfd.Filter = "DXF Files (*.dxf)|*.dxf"
-        sfd.ShowDialog()
+        If sfd.ShowDialog() = DialogResult.OK Then save_map_dxf(sfd.FileName)
     End Sub
 
     Private Sub Button6_Click_1(sender As System.Object, e As System.EventArgs) Handles Button6.Click

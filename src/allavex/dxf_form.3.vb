@@ -3,7 +3,6 @@ Partial Public Class dxf_form
     Inherits Form
 
 
-    Dim x1, y1 As Double
 
 
 

@@ -8,7 +8,7 @@ Partial Public Class dxf_form
     ''' -15 when aborted. It reads the file in one pass, then explodes inserts, reports counts and
     ''' compacts the layer list.
     ''' </summary>
-    Private Function convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx(ByVal cux As String) As Short
+    Private Function convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx(ByVal cux As String) As Short
 
         abort_dxf_conv = False
         arc_explode_scale_mismatch_count = 0

@@ -3,10 +3,6 @@ Partial Public Class dxf_form
     Inherits System.Windows.Forms.Form
 
 #Region "DXF Stuff"
-    Dim extract_x1 As Double
-    Dim extract_x2 As Double
-    Dim extract_y1 As Double
-    Dim extract_y2 As Double
 
     Private Sub convert_dxf_end()
     End Sub
@@ -108,10 +104,10 @@ Partial Public Class dxf_form
         extract_it = False
         If boun_box Then
             extract_it = True
-            extract_x1 = scale_x1
-            extract_x2 = scale_x2
-            extract_y1 = scale_y1
-            extract_y2 = scale_y2
+            extract_x1 = boun_box_x1
+            extract_x2 = boun_box_x2
+            extract_y1 = boun_box_y1
+            extract_y2 = boun_box_y2
         End If
 
         tp = ""

@@ -319,8 +319,6 @@ gi:
         Return (((((((((((((((0.0 + b8) << 8) + CDbl(b7)) << 8) + CDbl(b6)) << 8) + CDbl(b5)) << 8) + CDbl(b4)) << 8) + CDbl(b3)) << 8) + CDbl(b2)) << 8) + CDbl(b1))
     End Function
 
-    Dim pt_arra(,) As Double
-    Dim pti_arra(), pti_arra_counts() As Integer
 
 
     Private Sub clr_flags()

@@ -2,7 +2,6 @@ Namespace allavex
 Partial Public Class dxf_form
     Inherits System.Windows.Forms.Form
 
-    Private load_map_stata As Boolean
     ''' <summary>
     ''' Returns the number of entities found out of range. When guj is True they are also removed by
     ''' setting their code to 0; otherwise they are only counted.

@@ -60,6 +60,8 @@ Dim bobby As String = ""
 unpacked_name = ""
 Dim counter As Integer
 Dim index_start As Integer = -1
+Dim ig_was As Boolean = ig_expo
+ig_expo = True
 sep_cb.Text = ""
 ' Every "~" ends a token, so stored names and texts cannot carry one. The first character names
 ' the token: @ name, # separator code, Q end of a column. Other tokens are passed over here and
@@ -99,6 +101,7 @@ Else
 tempy = tempy & bobby
 End If
 Next counter
+ig_expo = ig_was
 End Sub
 
 ''' <summary>
@@ -910,7 +913,9 @@ sp_edit = spec_lb.SelectedIndex
 End Sub
 Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add_but.Click
 gp_return_text = ""
-gp_return = -1
+' The kind is the one shown in the option editor, "Add Field" when none is shown. The editor
+' then opens on the new option.
+gp_return = Math.Max(edit_dpec_cb.SelectedIndex, 0)
 If gp_return < 0 Then
 Exit Sub
 End If
@@ -928,6 +933,9 @@ spec_count += 1
 dsp_splist()
 spec_lb.SelectedIndex = sp_edit
 If edit_dpec_cb.SelectedIndex = 8 Or edit_dpec_cb.SelectedIndex = 9 Then
+' These need no editing, so the option is kept with the filter here.
+feal_line(ttb.SelectedIndex) = unload_sp_array(ttb.Text)
+export_data(expo_cb.SelectedIndex) = repack_fexport()
 Exit Sub
 End If
 start_editt()
@@ -1066,6 +1074,11 @@ export_changes = True
 End Sub
 
 Private Sub sep_cb_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sep_cb.SelectedIndexChanged
+If ig_expo = True Or expo_cb.SelectedIndex < 0 Then
+Exit Sub
+End If
+export_data(expo_cb.SelectedIndex) = repack_fexport()
+export_changes = True
 End Sub
 
 Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click

@@ -265,7 +265,7 @@ len0:
             sw.Close()
         End If
         latlong_SETi = False
-        ensure_file_mandatory_correctorr()
+        Form1.ensure_file_mandatory_correctorr()
         Me.Close()
 len1:
     End Sub

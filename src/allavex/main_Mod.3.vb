@@ -67,9 +67,9 @@ Partial Module main_mod
 
     End Sub
     ''' <summary>
-    ''' Counts the set pixels in P_bit read as 1bpp, using LOCKBIT_looky. Areas are cleared black
-    ''' and shapes filled white, so the result is the painted pixel count. LOCKBIT_make_lookup_table
-    ''' must have run first.
+    ''' Counts the set pixels in P_bit read as 24bpp, using LOCKBIT_looky: a white pixel holds 24 set
+    ''' bits. Areas are cleared black and shapes filled white, so the result is the painted pixel
+    ''' count. LOCKBIT_make_lookup_table must have run first.
     ''' </summary>
     Friend Function countup_Pixy() As Integer
 
@@ -77,7 +77,7 @@ Partial Module main_mod
         LOCKBIT_kount = 0
         LOCKBIT_rect = New Rectangle(0, 0, P_bit.Width, P_bit.Height)
 
-        LOCKBIT_bmpData = P_bit.LockBits(LOCKBIT_rect, ImageLockMode.ReadOnly, PixelFormat.Format1bppIndexed)
+        LOCKBIT_bmpData = P_bit.LockBits(LOCKBIT_rect, ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb)
 
         'Step 2: Get the pointer to the FIRST scan line of data
         LOCKBIT_ptr = LOCKBIT_bmpData.Scan0
@@ -101,7 +101,7 @@ Partial Module main_mod
         'Step 5:  Put the bitmap back to original state
         P_bit.UnlockBits(LOCKBIT_bmpData)
 
-        Return LOCKBIT_kount
+        Return LOCKBIT_kount \ 24
 
     End Function
 
@@ -280,7 +280,7 @@ Partial Module main_mod
 
         ' sx1 is module-level scratch shared with other code.
         sx1 = CSng(Int(xmin / 32))
-        ' Rounding the width up to a multiple of 32 makes each 1bpp row exactly fill its 4-byte
+        ' Rounding the width up to a multiple of 32 makes each 24bpp row exactly fill its 4-byte
         ' stride, so countup_Pixy counts no padding bytes. For example, a 70-pixel extent becomes
         ' 96 and 64 stays 64. Height is not rounded.
         If sx1 * 32 <> xmin Then xmin = CInt((sx1 + 1) * 32)

@@ -4,12 +4,6 @@ Module main_mod
 
     Friend tp As String
     Friend tp2 As String
-    Friend nl As String
-    Friend the_text_dump As String
-    Friend data() As String
-    Friend fields_data_errors_countt As Integer
-    Friend fields_draw_errors_countt As Integer
-    Friend fields_gridtitle() As String
 
 
     Friend Function do_yesno_box(ByVal com As String, ByVal dat As String) As Boolean

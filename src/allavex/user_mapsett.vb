@@ -240,8 +240,8 @@ Public Class user_mapsett
 
         ssch_col_lab.BackColor = System.Drawing.Color.FromArgb(shadow.Clayer_systcoll(14))
         sscl_col_lab.BackColor = System.Drawing.Color.FromArgb(shadow.Clayer_systcoll(15))
-        show_txtTYPE_cb.Checked = shadow.show_tree_text_type
-        show_txtCAT_cb.Checked = shadow.show_tree_text_cat
+        show_txtTYPE_cb.Checked = show_tree_text_type
+        show_txtCAT_cb.Checked = show_tree_text_cat
 
         show_txt_cb.Checked = shadow.show_tree_text
         show_txtbg_cb.Checked = shadow.show_tree_text_bggg

@@ -121,9 +121,9 @@ bugger:
     Private Function zuhdo_tree(ByVal pext As String) As Byte   'Mainly used for events and such.  ie: the start benches
         If Len(tp) = Len(pext) + 1 Then
             If Mid(tp, 1, Len(pext)) = pext Then
-                ' For example, pext "x" and tp "xc" give 2; a trailing "a" returns 0, the same as
-                ' no match.
-                Return Asc(Mid(tp, Len(pext) + 1, 1)) - 97
+                ' For example, pext "x" and tp "xc" give 3; save_file writes the first slot as "a",
+                ' which gives 1.
+                Return Asc(Mid(tp, Len(pext) + 1, 1)) - 96
             End If
         End If
         Return 0

@@ -339,7 +339,7 @@ lex_fime:
             ' The bitmap is loaded from a copy, so the user's file is not left locked while the
             ' plan is shown.
             FileCopy(filen, napp_path & "arbor_image.tmp")
-            s_bit = New Bitmap(napp_path & "arbor_image.tmp")
+            s_bit = New Bitmap((napp_path & "arbor_image.tmp").Replace("\", IO.Path.DirectorySeparatorChar))
         End If
         plan_w = s_bit.Width
         plan_h = s_bit.Height

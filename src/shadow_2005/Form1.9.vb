@@ -169,7 +169,7 @@ Partial Friend Class Form1
         ss_image = Nothing
 
         If Dir(oapp_path & "\program_support\sun_small.gif") <> "" Then
-            ss_image = Bitmap.FromFile(oapp_path & "\program_support\sun_small.gif")
+            ss_image = Bitmap.FromFile((oapp_path & "\program_support\sun_small.gif").Replace("\", IO.Path.DirectorySeparatorChar))
             sun_w = 5
             sun_h = 5
             ' Width and height must both be under 41, so the limit is 40 x 40 pixels. A rejected
@@ -200,7 +200,7 @@ Partial Friend Class Form1
         nsew_image = Nothing
 
         If Dir(oapp_path & "\program_support\nsew.gif") <> "" Then
-            nsew_image = Bitmap.FromFile(oapp_path & "\program_support\nsew.gif")
+            nsew_image = Bitmap.FromFile((oapp_path & "\program_support\nsew.gif").Replace("\", IO.Path.DirectorySeparatorChar))
             compass_x = 100
             compass_y = 30
             compass_w = 50

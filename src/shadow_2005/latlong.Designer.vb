@@ -414,7 +414,7 @@ Partial Class latlong
         '
         Me.year_sel.BackColor = System.Drawing.Color.White
         Me.year_sel.Location = New System.Drawing.Point(92, 20)
-        Me.year_sel.Maximum = New Decimal(New Integer() {2020, 0, 0, 0})
+        Me.year_sel.Maximum = New Decimal(New Integer() {2100, 0, 0, 0})
         Me.year_sel.Minimum = New Decimal(New Integer() {2000, 0, 0, 0})
         Me.year_sel.Name = "year_sel"
         Me.year_sel.ReadOnly = True

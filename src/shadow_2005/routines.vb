@@ -269,7 +269,7 @@ errok:
     End Function
 
     ''' <summary>
-    ''' Keeps everything up to and including the last "\". Text with no "\" gives "".
+    ''' Keeps everything up to and including the last "\" or machine separator. Text with neither gives "".
     ''' </summary>
     Friend Function remove_filename(ByVal aq As String) As String
 
@@ -277,7 +277,7 @@ errok:
         Dim q As Short = -1
 
         For x As Short = 1 To Len(aq)
-            If Mid$(aq, x, 1) = "\" Then
+            If Mid$(aq, x, 1) = "\" Or Mid$(aq, x, 1) = IO.Path.DirectorySeparatorChar Then
                 q = x
             End If
         Next
@@ -392,14 +392,14 @@ errok:
     End Sub
 
     ''' <summary>
-    ''' Text with no "\" gives "", even a bare file name.
+    ''' Text with no "\" or machine separator gives "", even a bare file name.
     ''' </summary>
     Friend Function get_filename(ByVal aq As String) As String
 
         Dim q As Short = -1
 
         For x As Short = 1 To Len(aq)
-            If Mid$(aq, x, 1) = "\" Then
+            If Mid$(aq, x, 1) = "\" Or Mid$(aq, x, 1) = IO.Path.DirectorySeparatorChar Then
                 q = x
             End If
         Next

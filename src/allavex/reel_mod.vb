@@ -1,0 +1,4 @@
+Namespace allavex
+Module reel_mod
+End Module
+End Namespace

@@ -1,0 +1,95 @@
+Imports System.Drawing
+Imports System.IO
+Imports allavex
+Imports Xunit
+
+' Make AVI: animator hands each frame to avi_module.AviWriter, which writes a RIFF AVI file.
+Public Class AviTests
+
+    Private Shared Function i32(d As Byte(), ofs As Integer) As Integer
+        Return BitConverter.ToInt32(d, ofs)
+    End Function
+
+    Private Shared Function tag(d As Byte(), ofs As Integer) As String
+        Return System.Text.Encoding.ASCII.GetString(d, ofs, 4)
+    End Function
+
+    <Fact>
+    Public Sub Make_avi_writes_one_frame_per_time_step_of_the_map_size()
+        Dim wp As String = Path.Combine(Path.GetTempPath(), "h7_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(wp, "Active", "Animation"))
+        system_work_path = wp
+        anim_autoFNm = True
+        For k As Integer = 0 To 11          ' as the main window's start fills them
+            months(k) = MonthName(k + 1) : months_dc(k) = 30
+        Next
+        Dim an As animator = Nothing
+        Dim u As New UiDriver()
+        u.Run(Sub()
+                  an = New animator()
+                  an.Show()
+                  an.ts_st_combo.SelectedIndex = 7    ' 10 am
+                  an.ts_et_combo.SelectedIndex = 1    ' 2 pm
+                  an.iv_et_combo.SelectedIndex = 8    ' 15 minutes
+                  an.Button1.PerformClick()
+              End Sub)
+        Assert.Equal("17", an.pro_tt_lab.Text)
+        Assert.Equal("ArbShad_21st_June.avi", Path.GetFileName(avi_LAST_filename))
+        Dim d As Byte() = File.ReadAllBytes(Path.Combine(wp, "Active", "Animation", "ArbShad_21st_June.avi"))
+        Assert.Equal("RIFF", tag(d, 0))
+        Assert.Equal(d.Length - 8, i32(d, 4))
+        Assert.Equal(17, i32(d, 48))
+        Assert.Equal(m_bit.Width, i32(d, 64))
+        Assert.Equal(m_bit.Height, i32(d, 68))
+    End Sub
+
+    <Fact>
+    Public Sub Frames_written_give_a_riff_avi_with_their_count_size_and_rows_bottom_up()
+        Dim f As String = Path.Combine(Path.GetTempPath(), "h7_" & Guid.NewGuid().ToString("N") & ".avi")
+        Dim w As New avi_module.AviWriter()
+        Assert.True(w.OpenAVIi(f, 25))
+        For i As Integer = 0 To 2
+            Using b As New Bitmap(70, 40)
+                Using g As Graphics = Graphics.FromImage(b)
+                    g.Clear(Color.Blue)
+                End Using
+                b.SetPixel(0, 0, Color.Red)
+                w.AddFrame(b)
+            End Using
+        Next
+        w.Close()
+        Assert.Equal(3, frames_processed)
+
+        Dim d As Byte() = File.ReadAllBytes(f)
+        Assert.Equal("RIFF", tag(d, 0))
+        Assert.Equal(d.Length - 8, i32(d, 4))
+        Assert.Equal("AVI ", tag(d, 8))
+        Assert.Equal("avih", tag(d, 24))
+        Assert.Equal(3, i32(d, 48))      ' total frames
+        Assert.Equal(70, i32(d, 64))
+        Assert.Equal(40, i32(d, 68))
+        Assert.Equal("vids", tag(d, 108))
+        Assert.Equal(1, i32(d, 128))     ' scale
+        Assert.Equal(25, i32(d, 132))    ' rate
+        Assert.Equal(3, i32(d, 140))     ' stream length
+        Assert.Equal(24, BitConverter.ToInt16(d, 186))
+        Assert.Equal("movi", tag(d, 220))
+        ' 70 pixels of 3 bytes make rows of 212 bytes; the top-left red pixel is in the last row.
+        Assert.Equal("00db", tag(d, 224))
+        Assert.Equal(212 * 40, i32(d, 228))
+        Dim top_row As Integer = 232 + 212 * 39
+        Assert.Equal({0, 0, 255}, {CInt(d(top_row)), CInt(d(top_row + 1)), CInt(d(top_row + 2))})
+        Assert.Equal({255, 0, 0}, {CInt(d(232)), CInt(d(233)), CInt(d(234))})
+        Dim idx As Integer = 224 + 3 * (8 + 212 * 40)
+        Assert.Equal("idx1", tag(d, idx))
+        Assert.Equal(3 * 16, i32(d, idx + 4))
+        Assert.Equal(4 + 8 + 212 * 40, i32(d, idx + 8 + 16 + 8))   ' second frame's offset from "movi"
+    End Sub
+
+    <Fact>
+    Public Sub A_file_that_cannot_be_made_is_refused()
+        Dim w As New avi_module.AviWriter()
+        Assert.False(w.OpenAVIi(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"), "x.avi"), 25))
+    End Sub
+
+End Class

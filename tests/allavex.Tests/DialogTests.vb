@@ -1,0 +1,212 @@
+Imports System.IO
+Imports allavex
+Imports Xunit
+
+' The dialogs are shown modeless and driven through their own buttons, so no modal loop blocks.
+Public Class DialogTests
+
+    Private Shared Sub add_field(nam As String, typ As Short)
+        chk_field_array(5, False, fields_count)
+        preset_blank_fields(fields_count)
+        fields_name(fields_count) = nam
+        fields_gridtitle(fields_count) = nam
+        fields_edittitle(fields_count) = nam
+        fields_typea(fields_count) = typ
+        fields_count += 1
+    End Sub
+
+    Private Shared Sub set_data(ParamArray lines() As String)
+        data_count = 0
+        For Each l In lines
+            chk_array("data", 5, 1, False)
+            data(data_count) = l
+            data_count += 1
+        Next
+        current_index = 0
+    End Sub
+
+    Private Shared Function new_work_path() As String
+        Dim p As String = Path.Combine(Path.GetTempPath(), "h4_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(p)
+        system_work_path = p
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub Axiom_ok_returns_the_number_of_a_positive_field()
+        fields_count = 0
+        add_field("height", 106)
+        Dim ax As New axon()
+        ax.new_kode = 106
+        ax.idf_index = 0
+        ax.numbox.Text = "12.5"
+        ax.Show()
+        ax.okbut.PerformClick()
+        Assert.Equal(1, ax.ret_text_count)
+        Assert.Equal("12.5", ax.ret_texti(0))
+        Assert.True(ax.axiom_return_status >= 0)
+    End Sub
+
+    <Fact>
+    Public Sub Axiom_refuses_a_negative_for_a_positive_field()
+        fields_count = 0
+        add_field("height", 106)
+        Dim ax As axon = Nothing
+        Dim ui As New UiDriver()
+        ui.Run(Sub()
+                   ax = New axon()
+                   ax.new_kode = 106
+                   ax.idf_index = 0
+                   ax.numbox.Text = "-3"
+                   ax.Show()
+                   ax.okbut.PerformClick()
+               End Sub, 30)
+        Assert.Single(ui.Messages)
+        Assert.Equal(0, ax.ret_text_count)
+        Assert.True(ax.axiom_return_status < 0)
+    End Sub
+
+    <Fact>
+    Public Sub Axiom_takes_a_negative_height_and_cancel_returns_nothing()
+        Dim ax As New axon()
+        ax.idf_index = -77
+        ax.Show()
+        ax.numbox.Text = "-4"
+        ax.okbut.PerformClick()
+        Assert.Equal("-4", ax.ret_texti(0))
+        Dim ax2 As New axon()
+        ax2.idf_index = -99
+        ax2.Show()
+        ax2.numbox.Text = "7"
+        ax2.canbut.PerformClick()
+        Assert.Equal(0, ax2.ret_text_count)
+        Assert.True(ax2.axiom_return_status < 0)
+    End Sub
+
+    <Fact>
+    Public Sub Io_form_choice_sets_gp_return()
+        new_work_path()
+        gp_return = -1
+        Dim iof As New io_form()
+        iof.Show()
+        iof.io_30_but.PerformClick()
+        Assert.Equal(30S, gp_return)
+    End Sub
+
+    <Fact>
+    Public Sub Io_form_recent_file_returns_44_with_the_newest_path()
+        Dim wp As String = new_work_path()
+        Directory.CreateDirectory(wp & "\System")
+        File.WriteAllLines(wp & "\System\file_log.axr", {"old.asd", "new.asd"})
+        gp_return = -1
+        Dim iof As New io_form()
+        iof.Show()
+        iof.recent_lb.SelectedIndex = 0
+        iof.io_44_but.PerformClick()
+        Assert.Equal(44S, gp_return)
+        Assert.Equal("new.asd", gp_return_text)
+    End Sub
+
+    <Fact>
+    Public Sub Import_form_reads_a_delimited_file_into_records()
+        Dim wp As String = new_work_path()
+        Directory.CreateDirectory(wp & "\Active")
+        fields_count = 0
+        add_field("name", 101)
+        add_field("height", 106)
+        add_field("mapxyz", 100)
+        set_data("name#old~")
+        Dim csv As String = Path.Combine(wp, "trees.csv")
+        File.WriteAllLines(csv, {"Name,Height,East,North", "Oak,12,5,7", "Ash,9,1.5,2"})
+        Dim impf As New import_form()
+        impf.Show()
+        impf.import_path = csv
+        impf.read_headings()
+        impf.x_cb.Text = "East"
+        impf.y_cb.Text = "North"
+        impf.Button7.PerformClick()
+        Assert.Equal(1S, import_returnn)
+        Assert.Equal(2, data_count)
+        update_fields_userdata(1, 0, False)
+        Assert.Equal("Ash", fields_userdata(0))
+        Assert.Equal("9", fields_userdata(1))
+        Assert.Equal("1.5x2y0z", fields_svr_xyz)
+        Assert.True(File.Exists(wp & "\Active\text_import_filters.axr"))
+    End Sub
+
+    <Fact>
+    Public Sub Edittree_aux_button_changes_the_record_and_ok_reports_it()
+        fields_count = 0
+        add_field("count", 106)
+        fields_aux_option_1(0) = 1
+        fields_aux_option_1_data(0) = "2"
+        set_data("count#3~")
+        Dim et As New edittree()
+        et.Show()
+        Dim r As System.Drawing.Rectangle = fields_but_rect1(0)
+        Form1.epb_event(r.X + 1, r.Y + 1, False)
+        et.okbut.PerformClick()
+        Assert.Equal(1, et.edittree_return)
+        update_fields_userdata(0, 0, False)
+        Assert.Equal("5", fields_userdata(0))
+    End Sub
+
+    <Fact>
+    Public Sub Edittree_cancel_puts_the_record_back()
+        fields_count = 0
+        add_field("count", 106)
+        fields_aux_option_1(0) = 1
+        fields_aux_option_1_data(0) = "2"
+        set_data("count#3~")
+        Dim et As New edittree()
+        et.Show()
+        Dim r As System.Drawing.Rectangle = fields_but_rect1(0)
+        Form1.epb_event(r.X + 1, r.Y + 1, False)
+        et.canbut.PerformClick()
+        Assert.Equal(0, et.edittree_return)
+        Assert.Equal("count#3~", data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Dsp_order_applies_the_list_order_to_the_fields()
+        fields_count = 0
+        add_field("a", 101)
+        add_field("b", 101)
+        add_field("c", 101)
+        Dim dso As New dsp_order()
+        dso.Show()
+        dso.sdo_lb.SelectedIndex = 2
+        dso.Button4.PerformClick()
+        dso.okbut.PerformClick()
+        Assert.Equal({"a", "c", "b"}, {fields_name(0), fields_name(1), fields_name(2)})
+    End Sub
+
+    <Fact>
+    Public Sub Findrep_replaces_text_in_the_column()
+        fields_count = 0
+        add_field("name", 101)
+        set_data("name#Oak tree~", "name#Ash~")
+        Dim mcff As New mod_clm_findrep()
+        mcff.tab_fr_cb_name = "name"
+        mcff.Show()
+        mcff.find_tb.Text = "Oak"
+        mcff.rep_tb.Text = "Elm"
+        mcff.Button7.PerformClick()
+        update_fields_userdata(0, 0, False)
+        Assert.Equal("Elm tree", fields_userdata(0))
+        update_fields_userdata(1, 0, False)
+        Assert.Equal("Ash", fields_userdata(0))
+    End Sub
+
+    <Fact>
+    Public Sub Cci_selector_returns_the_index_and_its_cad_colour()
+        Dim cc As New cci_selector()
+        cc.cci_vala = 3
+        cc.Show()
+        Assert.Equal("3", cc.cci_tb.Text)
+        cc.cci_tb.Text = "5"
+        cc.okbut.PerformClick()
+        Assert.Equal(5, cc.cci_vala)
+        Assert.Equal(System.Drawing.Color.Blue.ToArgb(), cc.dsc_lab.BackColor.ToArgb())
+    End Sub
+End Class
