@@ -59,7 +59,6 @@ Partial Friend Class analyse
             sw_ascr.WriteLine("EndScan")
             sw_ascr.Close()
             anaz = False
-            update_amenu()
         End If
         If mode <> 2 Then
             If scanner_stat <> 0 Then clr_code_vars() : get_dayz_code(0, 0, 0, 0, False)
@@ -135,6 +134,7 @@ Partial Friend Class analyse
             End If
         End If
         draw_border()
+        If mode = 1 Then update_amenu()
     End Sub
 
     ''' <summary>

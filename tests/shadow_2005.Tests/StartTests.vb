@@ -14,6 +14,8 @@ Public Class StartTests
                         End If
                         Return False
                     End Function
+        ' A start in this process after another one makes the module's state anew, as a new process would.
+        GetType(main_code).TypeInitializer.Invoke(Nothing, Nothing)
         ui.RunEntryPoint(GetType(Form1).Assembly)
         Assert.Contains("Demonstration Mode", title)
         Assert.DoesNotContain(ui.Messages, Function(m) m.Contains("not found") OrElse m.Contains("Can not"))
