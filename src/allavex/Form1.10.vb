@@ -20,8 +20,8 @@ Partial Public Class Form1
 
         If data_count <> 0 Then
             ' Rows that fit, less 2, give a page step. Example: height 500 and row height 24 gives
-            ' Int(20.8) - 2 = 18. list_scrn_row_hgt is only set in dsp_list_screen, so that must
-            ' have run first to avoid dividing by zero.
+            ' Int(20.8) - 2 = 18. list_scrn_row_hgt starts at 24 and dsp_list_screen sets it for the
+            ' font in use.
             qq = Int(lpb.Height / list_scrn_row_hgt) - 2
             If qq < 1 Then qq = 1
             vsb.LargeChange = qq

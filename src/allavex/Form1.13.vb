@@ -16,7 +16,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' P_bit is recoloured and flipped in place, so each call needs a freshly loaded mask. A second
+    ''' P_bit is recoloured in place, so each call needs a freshly loaded mask. A second
     ''' pass over the same bitmap would find no opaque white left.
     ''' </summary>
     Private Sub draw_overlay_image()
@@ -64,9 +64,9 @@ Partial Public Class Form1
 
         dp_rect.X = sx1
         dp_rect.Y = sy1
-        ' Rotating 180° and then flipping X is a vertical flip, which matches the negated y.
-        P_bit.RotateFlip(RotateFlipType.Rotate180FlipX)
-        m_gra.DrawImage(P_bit, dp_rect, sp_rect, GraphicsUnit.Pixel)
+        ' The mask is drawn flipped top to bottom, which matches the negated y: its top-left corner
+        ' goes to the bottom-left of dp_rect. Mono's RotateFlip leaves a drawn-on bitmap unturned.
+        m_gra.DrawImage(P_bit, {New Point(dp_rect.Left, dp_rect.Bottom), New Point(dp_rect.Right, dp_rect.Bottom), dp_rect.Location}, sp_rect, GraphicsUnit.Pixel)
 
     End Sub
     Private Sub do_title_border_ashadd()

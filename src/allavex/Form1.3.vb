@@ -395,7 +395,11 @@ Partial Public Class Form1
         End If
         ' BatteryLifePercent is a fraction from 0 to 1, e.g. 0.87 shows "Pwr:87%". Int drops any
         ' fraction instead of rounding.
-        batt_lab.Text = "Pwr:" & CStr(Int(SystemInformation.PowerStatus.BatteryLifePercent.ToString * 100)) & "%"
+        ' Mono's X11 driver has no PowerStatus and throws; the label then keeps its text.
+        Try
+            batt_lab.Text = "Pwr:" & CStr(Int(SystemInformation.PowerStatus.BatteryLifePercent.ToString * 100)) & "%"
+        Catch ex As NotImplementedException
+        End Try
 
     End Sub
 
@@ -430,6 +434,7 @@ Partial Public Class Form1
     Private Sub reset_user_circles()
         ucircle_pickedd(0) = False
         ucircle_pickedd(1) = False
+        update_crossing_user_circles()
     End Sub
 
     Private Sub ReseTT()

@@ -89,7 +89,7 @@ Partial Public Class Form1
     ''' flag lets the handler tell the two apart.
     ''' </summary>
     Dim avoid_scroll_bar_change As Boolean
-    Dim list_scrn_row_hgt As Integer
+    Dim list_scrn_row_hgt As Integer = 24
     Dim list_scrn_row_tot As Integer   '   var to count the total number of rows
     Dim list_scrn_clm_tot As Integer
 

@@ -377,7 +377,8 @@ Public Class animator
             If avi_LAST_filename = "" Then Exit Sub
             If File.Exists(avi_LAST_filename) = False Then Exit Sub
 
-            Process.Start("wmplayer.exe", avi_LAST_filename)
+            ' Quoted, so a path with spaces or backslashes reaches the player whole.
+            Process.Start("wmplayer.exe", """" & avi_LAST_filename & """")
 
 
         Else

@@ -2,16 +2,27 @@ Namespace allavex
 Public Class edittree
 
     ''' <summary>
-    ''' Below 0: closed without changes, or cancelled. 0: the record was changed and put back on
-    ''' cancel, so only its list line needs redrawing. Above 0: the record was changed.
+    ''' Below 0: cancelled with nothing changed. 0: OK with nothing changed, so only the list line
+    ''' is redrawn. Above 0: the record was changed, and the tree is rebuilt from it whether the
+    ''' change was kept with OK or put back on cancel.
     ''' </summary>
     Friend edittree_return As Integer = -1
     Dim org_line As String
+    Dim touched As Boolean = False
     Dim ok_pressed As Boolean = False
 
     Private Sub edittree_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         org_line = data(current_index)
         edittree_return = -1
+        lay_rows()
+        AddHandler Form1.axon_strip.ItemClicked, AddressOf strip_picked
+    End Sub
+
+    ''' <summary>
+    ''' A list field is set from the main window's axon_strip after epb_event has returned; this
+    ''' runs after the strip's own handler and shows the new value.
+    ''' </summary>
+    Private Sub strip_picked(sender As Object, e As ToolStripItemClickedEventArgs)
         lay_rows()
     End Sub
 
@@ -20,6 +31,7 @@ Public Class edittree
     ''' rectangles are the ones epb_event tests the clicks against.
     ''' </summary>
     Private Sub lay_rows()
+        If data(current_index) <> org_line Then touched = True
         update_fields_userdata(current_index, 1, False)
         Dim ry As Integer = 0, rh As Integer
         Dim bw As Integer = 30
@@ -80,11 +92,11 @@ Public Class edittree
     ''' Without OK, a changed record is put back as it was when the window opened.
     ''' </summary>
     Private Sub edittree_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If data(current_index) = org_line Then Exit Sub
-        If ok_pressed Then
+        RemoveHandler Form1.axon_strip.ItemClicked, AddressOf strip_picked
+        If Not ok_pressed Then data(current_index) = org_line
+        If touched Then
             edittree_return = 1
-        Else
-            data(current_index) = org_line
+        ElseIf ok_pressed Then
             edittree_return = 0
         End If
     End Sub

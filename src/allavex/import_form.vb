@@ -36,9 +36,10 @@ Public Class import_form
 
     ''' <summary>
     ''' A column goes to the field whose name or grid title matches its heading, in any case. The
-    ''' map field (type 100) is filled from the X, Y and Z columns instead.
+    ''' X, Y and Z columns give the map point (the type 100 field) instead.
     ''' </summary>
     Private Function get_clm_field(ByVal clm As Integer) As Integer
+        If clm_names(clm) = x_cb.Text Or clm_names(clm) = y_cb.Text Or clm_names(clm) = z_cb.Text Then Return -1
         For i = 0 To fields_count - 1
             If fields_typea(i) <> 100 Then
                 If LCase(fields_name(i)) = LCase(clm_names(clm)) Or LCase(fields_gridtitle(i)) = LCase(clm_names(clm)) Then Return i
@@ -65,6 +66,10 @@ Public Class import_form
             cb.Items.AddRange(clm_names)
         Next
         x_cb.Text = xs : y_cb.Text = ys : z_cb.Text = zs
+        show_clms()
+    End Sub
+
+    Private Sub show_clms() Handles x_cb.TextChanged, y_cb.TextChanged, z_cb.TextChanged
         tp = ""
         For i = 0 To clm_names.Length - 1
             If get_clm_field(i) >= 0 Then tp = tp & clm_names(i) & " > " & fields_name(get_clm_field(i)) & nl
@@ -87,9 +92,9 @@ Public Class import_form
     End Sub
 
     ''' <summary>
-    ''' Every line after the heading becomes one record and the records replace the current list.
-    ''' A record gets a map point when the X and Y columns are chosen. Values the record format can
-    ''' not hold are left out and reported once.
+    ''' Every line after the heading becomes one record, added after the current ones, and the
+    ''' first of them becomes current. A record gets a map point when the X and Y columns are
+    ''' chosen. Values the record format can not hold are left out and reported once.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         If clm_names.Length = 0 Then
@@ -105,8 +110,8 @@ Public Class import_form
         If Not open_sr(import_path, "Text Import File") Then Exit Sub
         Dim errfl As Boolean = False
         Dim pz() As String
+        Dim first_new As Integer = data_count
         sr.ReadLine()
-        data_count = 0
         Do While sr.Peek <> -1
             tp = sr.ReadLine()
             If Trim(tp) = "" Then Continue Do
@@ -130,8 +135,7 @@ Public Class import_form
             data_count += 1
         Loop
         sr.Close()
-        current_index = -1
-        If data_count > 0 Then current_index = 0
+        If data_count > first_new Then current_index = first_new
         If create_sw(sett_path) Then
             sw.WriteLine(sep_cb.Text)
             sw.WriteLine(x_cb.Text)

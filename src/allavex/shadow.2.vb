@@ -22,10 +22,17 @@ Partial Module shadow
     ''' <summary>
     ''' Acts on the reload requests before a draw: each requested draw stack is emptied and its
     ''' outlines flagged for rebuilding, and the tree data is read again first when asked. The
-    ''' per-item arrays must already be sized for data_count and houses_count.
+    ''' per-item arrays must already be sized for data_count and houses_count. The trace column
+    ''' tables are sized to index 1000 on the first call.
     ''' </summary>
     Friend Sub setup_display_arrayz()
         Dim i As Integer
+        If trace_array_stat = False Then
+            ReDim narySTAT(1, 1000)
+            ReDim alizon_y_m2(1000, 1)
+            ReDim alizon_x_m2(1000, 1)
+            trace_array_stat = True
+        End If
         If recalc_canopy_shadow_and_reload_tree_datar Then
             recalc_canopy_shadow_and_reload_tree_datar = False
             canopy_shad_xy_drawstak_count = 0

@@ -2760,6 +2760,8 @@ oobetty:
 
 
         If sx1 = sx2 Then
+            ' Two upright lines are parallel too.
+            If tx1 = tx2 Then get_linecrozz = 2 : Exit Function
 
             'this one is next line
             tlm = (ty2 - ty1) / (tx2 - tx1)

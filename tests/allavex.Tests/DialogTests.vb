@@ -5,14 +5,11 @@ Imports Xunit
 ' The dialogs are shown modeless and driven through their own buttons, so no modal loop blocks.
 Public Class DialogTests
 
-    Private Shared Sub add_field(nam As String, typ As Short)
-        chk_field_array(5, False, fields_count)
-        preset_blank_fields(fields_count)
-        fields_name(fields_count) = nam
-        fields_gridtitle(fields_count) = nam
-        fields_edittitle(fields_count) = nam
-        fields_typea(fields_count) = typ
-        fields_count += 1
+    ' The program's own tree fields: the list checks need category, height and crown height.
+    Private Shared Sub tree_fields()
+        Dim f As New Form1()
+        fields_count = 0
+        f.ensure_file_mandatory_correctorr()
     End Sub
 
     Private Shared Sub set_data(ParamArray lines() As String)
@@ -25,6 +22,11 @@ Public Class DialogTests
         current_index = 0
     End Sub
 
+    ' A click on the record panel, as the mouse gives it.
+    Private Shared Sub click_epb(et As edittree, r As System.Drawing.Rectangle)
+        et.GetType().GetMethod("epb_MouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(et, {et.epb, New MouseEventArgs(MouseButtons.Left, 1, r.X + 1, r.Y + 1, 0)})
+    End Sub
+
     Private Shared Function new_work_path() As String
         Dim p As String = Path.Combine(Path.GetTempPath(), "h4_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(p)
@@ -34,11 +36,10 @@ Public Class DialogTests
 
     <Fact>
     Public Sub Axiom_ok_returns_the_number_of_a_positive_field()
-        fields_count = 0
-        add_field("height", 106)
+        tree_fields()
         Dim ax As New axon()
         ax.new_kode = 106
-        ax.idf_index = 0
+        ax.idf_index = get_field_index_from_name(name_hgt)
         ax.numbox.Text = "12.5"
         ax.Show()
         ax.okbut.PerformClick()
@@ -49,14 +50,13 @@ Public Class DialogTests
 
     <Fact>
     Public Sub Axiom_refuses_a_negative_for_a_positive_field()
-        fields_count = 0
-        add_field("height", 106)
+        tree_fields()
         Dim ax As axon = Nothing
         Dim ui As New UiDriver()
         ui.Run(Sub()
                    ax = New axon()
                    ax.new_kode = 106
-                   ax.idf_index = 0
+                   ax.idf_index = get_field_index_from_name(name_hgt)
                    ax.numbox.Text = "-3"
                    ax.Show()
                    ax.okbut.PerformClick()
@@ -108,13 +108,10 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub Import_form_reads_a_delimited_file_into_records()
+    Public Sub Import_form_adds_the_lines_of_a_delimited_file_as_records()
         Dim wp As String = new_work_path()
         Directory.CreateDirectory(wp & "\Active")
-        fields_count = 0
-        add_field("name", 101)
-        add_field("height", 106)
-        add_field("mapxyz", 100)
+        tree_fields()
         set_data("name#old~")
         Dim csv As String = Path.Combine(wp, "trees.csv")
         File.WriteAllLines(csv, {"Name,Height,East,North", "Oak,12,5,7", "Ash,9,1.5,2"})
@@ -126,65 +123,62 @@ Public Class DialogTests
         impf.y_cb.Text = "North"
         impf.Button7.PerformClick()
         Assert.Equal(1S, import_returnn)
-        Assert.Equal(2, data_count)
-        update_fields_userdata(1, 0, False)
-        Assert.Equal("Ash", fields_userdata(0))
-        Assert.Equal("9", fields_userdata(1))
+        Assert.Equal(3, data_count)
+        Assert.Equal(1, current_index)
+        update_fields_userdata(2, 0, False)
+        Assert.Equal("Ash", fields_userdata(get_field_index_from_name(name_name)))
+        Assert.Equal("9", fields_userdata(get_field_index_from_name(name_hgt)))
+        Assert.Equal("", fields_userdata(get_field_index_from_name(name_e)))
         Assert.Equal("1.5x2y0z", fields_svr_xyz)
         Assert.True(File.Exists(wp & "\Active\text_import_filters.axr"))
     End Sub
 
     <Fact>
     Public Sub Edittree_aux_button_changes_the_record_and_ok_reports_it()
-        fields_count = 0
-        add_field("count", 106)
-        fields_aux_option_1(0) = 1
-        fields_aux_option_1_data(0) = "2"
-        set_data("count#3~")
+        tree_fields()
+        Dim h As Integer = get_field_index_from_name(name_hgt)
+        fields_aux_option_1(h) = 1
+        fields_aux_option_1_data(h) = "2"
+        set_data("height#3~")
         Dim et As New edittree()
         et.Show()
-        Dim r As System.Drawing.Rectangle = fields_but_rect1(0)
-        Form1.epb_event(r.X + 1, r.Y + 1, False)
+        click_epb(et, fields_but_rect1(h))
         et.okbut.PerformClick()
         Assert.Equal(1, et.edittree_return)
         update_fields_userdata(0, 0, False)
-        Assert.Equal("5", fields_userdata(0))
+        Assert.Equal("5", fields_userdata(h))
     End Sub
 
     <Fact>
-    Public Sub Edittree_cancel_puts_the_record_back()
-        fields_count = 0
-        add_field("count", 106)
-        fields_aux_option_1(0) = 1
-        fields_aux_option_1_data(0) = "2"
-        set_data("count#3~")
+    Public Sub Edittree_cancel_puts_the_record_back_and_asks_for_its_rebuild()
+        tree_fields()
+        Dim h As Integer = get_field_index_from_name(name_hgt)
+        fields_aux_option_1(h) = 1
+        fields_aux_option_1_data(h) = "2"
+        set_data("height#3~")
         Dim et As New edittree()
         et.Show()
-        Dim r As System.Drawing.Rectangle = fields_but_rect1(0)
-        Form1.epb_event(r.X + 1, r.Y + 1, False)
+        click_epb(et, fields_but_rect1(h))
         et.canbut.PerformClick()
-        Assert.Equal(0, et.edittree_return)
-        Assert.Equal("count#3~", data(0))
+        Assert.Equal(1, et.edittree_return)
+        Assert.Equal("height#3~", data(0))
     End Sub
 
     <Fact>
     Public Sub Dsp_order_applies_the_list_order_to_the_fields()
-        fields_count = 0
-        add_field("a", 101)
-        add_field("b", 101)
-        add_field("c", 101)
+        tree_fields()
         Dim dso As New dsp_order()
         dso.Show()
-        dso.sdo_lb.SelectedIndex = 2
+        dso.sdo_lb.SelectedIndex = fields_count - 1
         dso.Button4.PerformClick()
         dso.okbut.PerformClick()
-        Assert.Equal({"a", "c", "b"}, {fields_name(0), fields_name(1), fields_name(2)})
+        Assert.Equal({name_ucp, name_xyz}, {fields_name(fields_count - 2), fields_name(fields_count - 1)})
     End Sub
 
     <Fact>
     Public Sub Findrep_replaces_text_in_the_column()
-        fields_count = 0
-        add_field("name", 101)
+        tree_fields()
+        Dim n As Integer = get_field_index_from_name(name_name)
         set_data("name#Oak tree~", "name#Ash~")
         Dim mcff As New mod_clm_findrep()
         mcff.tab_fr_cb_name = "name"
@@ -193,9 +187,9 @@ Public Class DialogTests
         mcff.rep_tb.Text = "Elm"
         mcff.Button7.PerformClick()
         update_fields_userdata(0, 0, False)
-        Assert.Equal("Elm tree", fields_userdata(0))
+        Assert.Equal("Elm tree", fields_userdata(n))
         update_fields_userdata(1, 0, False)
-        Assert.Equal("Ash", fields_userdata(0))
+        Assert.Equal("Ash", fields_userdata(n))
     End Sub
 
     <Fact>

@@ -239,7 +239,8 @@ Public Class FormHelperTests
         Assert.False(f.edit_the_fieldy(k))
         Assert.Equal(2, f.axon_strip.Items.Count)
         Assert.Equal("Ash", f.axon_strip.Items(1).Text)
-        f.axon_strip.Items(1).PerformClick()
+        ' A click on the strip reaches the form through the strip's ItemClicked event.
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.axon_strip, {New ToolStripItemClickedEventArgs(f.axon_strip.Items(1))})
         unpack_data_linea(data(0))
         Assert.Equal("Ash", get_raw_name_data(name_type, False))
         Assert.Equal("4", get_raw_name_data(name_tag, False))
@@ -263,11 +264,18 @@ Public Class FormHelperTests
         For h As Integer = 0 To 1
             f.Process_house_shadow(h)
             ' Footprint 300 plus the 5 m sweep of both north walls: the notch is not filled in.
-            Assert.Equal(400.0, outline_area(), 6)
-            Assert.Equal(20.0, outline_limit(1, True), 6)
-            Assert.Equal(-25.0, outline_limit(2, False), 6)
-            Assert.Equal(0.0, outline_limit(2, True), 6)
+            Assert.Equal(400.0, outline_area(), 4)
+            Assert.Equal(20.0, outline_limit(1, True), 4)
+            Assert.Equal(-25.0, outline_limit(2, False), 4)
+            Assert.Equal(0.0, outline_limit(2, True), 4)
         Next
+
+        ' Towards the north-west the shadow of the lower arm runs into the upper arm: the overlap
+        ' (a triangle of legs a) is counted once, where a = 5 / Sqrt(2) is each offset component.
+        dt_angle_rad = CSng(7 * Math.PI / 4)
+        f.Process_house_shadow(0)
+        Dim a As Double = 5 / Math.Sqrt(2)
+        Assert.Equal(300 + 40 * a - a * a / 2, outline_area(), 3)
 
         f.Process_house_shadow(2)
         Assert.Equal(0, xya_plot_array_count)

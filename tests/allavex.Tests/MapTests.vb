@@ -30,7 +30,7 @@ Public Class MapTests
         months(5) = "June" : months_dc(5) = 30
         set_system_col_defaults() : set_system_opa_defaults()
         show_title = False : show_SUNtitle = False : show_area_shad_overlap = False : show_trace_shadd = False
-        latlong_SETi = True : inc_modar = False
+        latlong_SETi = True
         ignore_dsp_map_edit_list = True
         set_data_map_limitz_of(f)
         f.GetType().GetMethod("setup_true_trace_canopy_arrayz", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
@@ -44,6 +44,14 @@ Public Class MapTests
     Private Shared Sub set_data_map_limitz_of(f As Form1)
         f.set_data_map_limitz()
     End Sub
+
+    Private Shared Sub set_private(f As Form1, nam As String, vala As Object)
+        GetType(Form1).GetField(nam, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, vala)
+    End Sub
+
+    Private Shared Function get_private(f As Form1, nam As String) As Object
+        Return GetType(Form1).GetField(nam, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
 
     Private Shared Sub click(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
@@ -184,8 +192,9 @@ Public Class MapTests
     Public Sub Area_overlap_reports_the_shaded_share_of_the_current_area()
         Dim f As Form1 = new_site(tree_rec & "SVX#0x0y0z~")
         chk_array("area", 5, 2, False)
-        ' Area 0 lies 3 to 7 m north of the tree, in its shadow; area 1 as far south.
-        Dim ys() As Double = {3000, 7000, -7000, -3000}
+        ' Area 0 lies 3 to 9 m north of the tree, its south part in the shadow that ends near 7.7 m;
+        ' area 1 as far south.
+        Dim ys() As Double = {3000, 9000, -9000, -3000}
         For a As Integer = 0 To 1
             areas_pozz(0, 0, a) = -2000 : areas_pozz(0, 1, a) = ys(a * 2)
             areas_pozz(1, 0, a) = 2000 : areas_pozz(1, 1, a) = ys(a * 2)
@@ -197,10 +206,17 @@ Public Class MapTests
         show_area_shad_overlap = True
         LOCKBIT_make_lookup_table()
         areas_current = 0
+        show_area_shad_overlap = False
+        f.disp_map_screen()
+        Dim shaded As Color = map_pixel(0, -35), clear As Color = map_pixel(0, -85)
+        show_area_shad_overlap = True
         f.disp_map_screen()
         Dim m = System.Text.RegularExpressions.Regex.Match(f.opu_tb.Text, "Shadowed: .*\((\d+)%\)")
         Assert.True(m.Success)
-        Assert.InRange(CInt(m.Groups(1).Value), 50, 100)
+        Assert.InRange(CInt(m.Groups(1).Value), 30, 90)
+        ' The yellow goes over the shaded part only.
+        Assert.NotEqual(shaded, map_pixel(0, -35))
+        Assert.Equal(clear, map_pixel(0, -85))
         areas_current = 1
         f.disp_map_screen()
         Assert.Contains("(0%)", f.opu_tb.Text)
@@ -209,18 +225,17 @@ Public Class MapTests
     <Fact>
     Public Sub Lat_long_box_shows_until_the_site_is_set_and_zoom_lock_is_flagged()
         Dim f As Form1 = new_site(tree_rec & "SVX#0x0y0z~")
-        Dim rect As FieldInfo = GetType(Form1).GetField("latlong_rect", BindingFlags.NonPublic Or BindingFlags.Instance)
         latlong_SETi = False
-        inc_modar = True
+        set_private(f, "inc_modar", True)
         f.disp_map_screen()
-        Dim r As Rectangle = rect.GetValue(f)
+        Dim r As Rectangle = get_private(f, "latlong_rect")
         Assert.False(r.IsEmpty)
         Assert.True(New Rectangle(0, 0, f.mpb.Width, f.mpb.Height).Contains(r))
         Assert.Equal(Color.Orange.ToArgb(), m_bit.GetPixel(f.mpb.Width \ 2 - 28, 4).ToArgb())
         latlong_SETi = True
-        inc_modar = False
+        set_private(f, "inc_modar", False)
         f.disp_map_screen()
-        Assert.True(CType(rect.GetValue(f), Rectangle).IsEmpty)
+        Assert.True(CType(get_private(f, "latlong_rect"), Rectangle).IsEmpty)
         Assert.NotEqual(Color.Orange.ToArgb(), m_bit.GetPixel(f.mpb.Width \ 2 - 28, 4).ToArgb())
     End Sub
 #End Region
@@ -241,20 +256,20 @@ Public Class MapTests
     Public Sub Pick_button_plots_the_current_object_where_the_map_is_clicked_and_add_arms_a_new_one()
         Dim f As Form1 = new_site(tree_rec)
         f.disp_map_screen()
-        GetType(Form1).GetField("ignore_cb_cb", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+        set_private(f, "ignore_cb_cb", True)
         f.cb_mode.Items.Add("1")
         f.cb_mode.SelectedIndex = 0
         current_index = 0
         fields_svr_disabledd = False
         click(f.Button16)
-        Assert.Equal(95S, GetType(Form1).GetField("map_mode", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+        Assert.Equal(95S, get_private(f, "map_mode"))
         GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.mpb, New Object() {New MouseEventArgs(MouseButtons.Left, 1, screen_width_halff + 50, screen_height_halff - 20, 0)})
         unpack_data_linea(data(0))
         Assert.Equal("5000x2000y0z", unpack_svr_xyz)
 
         current_index = -1
         click(f.Button17)
-        Assert.Equal(1095S, GetType(Form1).GetField("map_mode", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+        Assert.Equal(1095S, get_private(f, "map_mode"))
     End Sub
 
     <Fact>
@@ -271,7 +286,7 @@ Public Class MapTests
         Dim f As Form1 = new_site()
         chk_array("area", 5, 1, False)
         areas_pozz_count(0) = 0 : areas_namea(0) = "A" : areas_countt = 1 : areas_current = 0
-        GetType(Form1).GetField("map_mode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 14001S)
+        set_private(f, "map_mode", 14001S)
         chk_array("xyz_pick", 5, 3, False)
         xyz_pick_count = 3
         xyz_pick_arrayy(0, 0) = 0 : xyz_pick_arrayy(1, 0) = 0
@@ -280,7 +295,7 @@ Public Class MapTests
         click(f.map_ml_fin_but)
         Assert.Equal(3, areas_pozz_count(0))
         Assert.Equal(3000.0, areas_pozz(2, 1, 0))
-        Assert.Equal(0S, GetType(Form1).GetField("map_mode", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+        Assert.Equal(0S, get_private(f, "map_mode"))
     End Sub
 #End Region
 
