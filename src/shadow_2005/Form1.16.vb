@@ -837,6 +837,8 @@ Inherits System.Windows.Forms.Form
 					End If
 					
 				Loop 
+				' Each note line was read back with a line end; save_file ends the last one itself.
+				If asu AndAlso notes_win.note_tb.Text.EndsWith(nl) Then notes_win.note_tb.Text = Strings.Left(notes_win.note_tb.Text, Len(notes_win.note_tb.Text) - Len(nl))
 				' The counts can appear anywhere in a keyed file, so they are only checked after
 				' the loop. By then, entries within the limit have already been written into the
 				' arrays.

@@ -203,7 +203,7 @@ Partial Friend Class Form1
 
             'notes
             If (notes_win.note_tb.Text <> "") Then
-                sw.WriteLine("notes_project") : sw.Write(notes_win.note_tb.Text)
+                sw.WriteLine("notes_project") : sw.WriteLine(notes_win.note_tb.Text)
             End If
             cas1_short = cas1_short + 1 : history_count = Len(notes_win.note_tb.Text)
 

@@ -516,7 +516,10 @@ Class edit_tree
     End Sub
 
     Private Sub eb_rs_but_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eb_rs_but.Click
+        ' As in Load: a redraw while the fields fill would store the old field values back.
+        edit_gfx = False
         load_data()
+        edit_gfx = True
         set_crown_buts()
         dsp_gfx()
     End Sub
