@@ -349,9 +349,9 @@ bum_test_exit:
             Exit Sub
         End If
 
-        xx2 = 40
+        xx2 = 40 * map_units_factor
         xx2 = xx2 / zoom_rrate
-        ' If 40 map units come to under 20 px the rings would crowd, so nothing is drawn.
+        ' If 40 m come to under 20 px the rings would crowd, so nothing is drawn.
         If xx2 < 20 Then Exit Sub
 
         gp_pen.Color = Color.Red

@@ -247,14 +247,14 @@ Partial Public Class Form1
         Return supp
     End Function
     ''' <summary>
-    ''' Returns the character code of the one letter after pext, minus 97, so "trees_nameb" gives 98
-    ''' - 97 = 1. Callers use the result as a truth value, so a key ending in "a" gives 0 and counts
-    ''' as no match. A key of any other length also gives 0.
+    ''' Returns the character code of the one letter after pext, minus 96, so "trees_namea" (the
+    ''' first slot, as the old program writes it) gives 1. Callers use the result as a truth value.
+    ''' A key of any other length gives 0.
     ''' </summary>
     Private Function zuhdo_tree(ByVal pext As String, ByVal mp As String) As Byte
         If Len(mp) = Len(pext) + 1 Then
             If Mid(mp, 1, Len(pext)) = pext Then
-                zuhdo_tree = Asc(Mid(mp, Len(pext) + 1, 1)) - 97
+                zuhdo_tree = Asc(Mid(mp, Len(pext) + 1, 1)) - 96
             Else
                 zuhdo_tree = 0
             End If

@@ -135,7 +135,10 @@ Public Class import_form
             data_count += 1
         Loop
         sr.Close()
-        If data_count > first_new Then current_index = first_new
+        If data_count > first_new Then
+            current_index = first_new
+            import_returnn = 1
+        End If
         If create_sw(sett_path) Then
             sw.WriteLine(sep_cb.Text)
             sw.WriteLine(x_cb.Text)
@@ -144,7 +147,6 @@ Public Class import_form
             sw.Close()
         End If
         If errfl Then MsgBox("Illegal characters detected - some values have been ignored.", vbInformation, "AllaVexow R4")
-        import_returnn = 1
         Me.Close()
     End Sub
 

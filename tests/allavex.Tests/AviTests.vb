@@ -41,6 +41,7 @@ Public Class AviTests
         Assert.Equal(17, i32(d, 48))
         Assert.Equal(m_bit.Width, i32(d, 64))
         Assert.Equal(m_bit.Height, i32(d, 68))
+        Directory.Delete(wp, True)
     End Sub
 
     <Fact>
@@ -84,6 +85,7 @@ Public Class AviTests
         Assert.Equal("idx1", tag(d, idx))
         Assert.Equal(3 * 16, i32(d, idx + 4))
         Assert.Equal(4 + 8 + 212 * 40, i32(d, idx + 8 + 16 + 8))   ' second frame's offset from "movi"
+        File.Delete(f)
     End Sub
 
     <Fact>

@@ -11,6 +11,8 @@ Public Class MapTests
     Private Const tree_rec As String = "tag#1~height#10~crown_height#2~north_canopy#3~east_canopy#3~south_canopy#3~west_canopy#3~uc_percent#80~"
 
     Private Shared Function new_site(ParamArray records() As String) As Form1
+        ' Only the test's own form draws.
+        ignore_dsp_map_edit_list = True
         Dim f As New Form1()
         fields_count = 0
         f.ensure_file_mandatory_correctorr()
@@ -30,9 +32,9 @@ Public Class MapTests
         months(5) = "June" : months_dc(5) = 30
         set_system_col_defaults() : set_system_opa_defaults()
         show_title = False : show_SUNtitle = False : show_area_shad_overlap = False : show_trace_shadd = False
+        show_true_shad = True : show_true_shadd_hatch = True : show_canopy = True : show_canopy_hatch = False
         latlong_SETi = True
-        ignore_dsp_map_edit_list = True
-        set_data_map_limitz_of(f)
+        f.set_data_map_limitz()
         f.GetType().GetMethod("setup_true_trace_canopy_arrayz", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
         set_to_reload_canopy_and_tree_data()
         set_to_reload_drawstak_display(True, True, True)
@@ -40,10 +42,6 @@ Public Class MapTests
         ignore_dsp_map_screen = False
         Return f
     End Function
-
-    Private Shared Sub set_data_map_limitz_of(f As Form1)
-        f.set_data_map_limitz()
-    End Sub
 
     Private Shared Sub set_private(f As Form1, nam As String, vala As Object)
         GetType(Form1).GetField(nam, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, vala)
@@ -107,6 +105,20 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub The_trace_shadow_covers_the_days_shadows_from_west_round_to_east()
+        Dim f As Form1 = new_site(tree_rec & "SVX#0x0y0z~")
+        f.disp_map_screen()
+        Assert.Equal(white, map_pixel(-60, -30).ToArgb())
+        show_trace_shadd = True : show_trace_shadd_hatch = True
+        f.disp_map_screen()
+        Assert.True(trace_rebuild_count(0) > 2)
+        ' Morning shadows fall north-west and late afternoon ones east.
+        Assert.NotEqual(white, map_pixel(-60, -30).ToArgb())
+        Assert.NotEqual(white, map_pixel(60, -30).ToArgb())
+        show_trace_shadd = False : show_trace_shadd_hatch = False
+    End Sub
+
+    <Fact>
     Public Sub Tree_data_takes_the_ultimate_values_in_use_and_an_upper_crown_of_uc_percent()
         new_site(tree_rec & "ultimate_height#15~ultimate_north#5~ultimate_east#6~ultimate_south#7~ultimate_west#8~")
         setup_tree_datar(0)
@@ -147,6 +159,10 @@ Public Class MapTests
 
     <Fact>
     Public Sub Stopping_the_map_only_stops_a_draw_in_progress()
+        ' The program's own main form, the one the module code draws.
+        Dim forms As Object = GetType(Form1).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim main_form As Form1 = forms.GetType().GetProperty("Form1").GetValue(forms)
+        main_form.map_running = False
         stop_ffs = False
         main_mod.map_running = False
         stop_da_mapp()
@@ -155,6 +171,11 @@ Public Class MapTests
         stop_da_mapp()
         Assert.True(stop_ffs)
         main_mod.map_running = False
+        stop_ffs = False
+        main_form.map_running = True
+        stop_da_mapp()
+        Assert.True(stop_ffs)
+        main_form.map_running = False
         stop_ffs = False
     End Sub
 #End Region
@@ -220,6 +241,18 @@ Public Class MapTests
         areas_current = 1
         f.disp_map_screen()
         Assert.Contains("(0%)", f.opu_tb.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Distance_overlay_measures_out_from_the_current_tree()
+        Dim f As Form1 = new_site(tree_rec & "SVX#0x0y0z~")
+        current_index = 0 : current_vertex = 0
+        f.disp_map_screen()
+        Assert.NotEqual(Color.Red.ToArgb(), map_pixel(100, 0).ToArgb())
+        set_private(f, "radial_measure", True)
+        f.disp_map_screen()
+        ' The 20 m radius runs east through 10 m, 100 px at 0.1 m a pixel.
+        Assert.Equal(Color.Red.ToArgb(), map_pixel(100, 0).ToArgb())
     End Sub
 
     <Fact>

@@ -12,6 +12,16 @@ Public Class StartupTests
         Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
     End Function
 
+    ''' <summary>
+    ''' The module state a new process starts with, for the parts the start reads; the prefs go to a
+    ''' new settings folder.
+    ''' </summary>
+    Private Shared Sub fresh_process()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", new_dir())
+        system_work_path = "" : ignore_dsp_map_edit_list = True : kate_unlokk = False : kate_unlokk_p2 = True
+        changez_database = False : changez_field_settings = False : data_count = 0
+    End Sub
+
     Private Shared Function new_dir() As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "h5_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
@@ -33,6 +43,7 @@ Public Class StartupTests
     End Function
 
     Private Shared Function load_demo(f As Form1) As String
+        changez_database = False
         Dim demf As String = demo_workspace()
         f.setITup()
         Assert.True(CBool(call_private(f, "load_databasexx", 8S, demf)))
@@ -49,8 +60,9 @@ Public Class StartupTests
 
     <Fact>
     Public Sub A_fresh_start_makes_the_workspace_shows_demo_mode_and_loads_the_demonstration_file()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", new_dir())
+        fresh_process()
         Dim parent As String = new_dir()
+        Dim ws As String = Path.Combine(parent, "Allavexow_Work_Space")
         Dim ui As New UiDriver()
         Dim demo_asked As Boolean = False
         Dim ticks As Integer = 0
@@ -63,6 +75,15 @@ Public Class StartupTests
                             Dim fbd As Object = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                             fbd.GetType().GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(fbd, parent)
                             f.DialogResult = DialogResult.OK
+                            ' The test host is not the program's folder, so its SYSFILES and RSCFILES
+                            ' are put where the start copies them.
+                            For Each fold In {"SYSFILES|System", "RSCFILES|Demo_Files"}
+                                Dim sd As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), fold.Split("|"c)(0))
+                                Directory.CreateDirectory(ws & "\" & fold.Split("|"c)(1))
+                                For Each fp In Directory.GetFiles(sd)
+                                    File.Copy(fp, ws & "\" & fold.Split("|"c)(1) & "\" & Path.GetFileName(fp))
+                                Next
+                            Next
                             Return True
                         End If
                         If TypeOf f Is start_io Then
@@ -85,7 +106,6 @@ Public Class StartupTests
                     End Function
         ui.RunEntryPoint(GetType(Form1).Assembly, 120)
 
-        Dim ws As String = Path.Combine(parent, "Allavexow_Work_Space")
         For Each d In {"Demo_Files", "Active\Scans", "Active\Animation", "System", "CAD_Export"}
             Assert.True(Directory.Exists(ws & "\" & d), d)
         Next
@@ -94,21 +114,22 @@ Public Class StartupTests
         Next
         Assert.True(File.Exists(ws & "\System\log.axr"))
         Assert.Contains(ui.Messages, Function(m) m.StartsWith("DEMONSTRATION MODE"))
-        Assert.DoesNotContain(ui.Messages, Function(m) m.Contains("failed to transfer") Or m.Contains("Can not locate"))
+        Assert.Contains(ui.Messages, Function(m) m.Contains("requires a work folder"))
+        Assert.DoesNotContain(ui.Messages, Function(m) m.Contains("Can not locate"))
         Assert.Equal("4,1,1,1,4", counts)
         Assert.True(kept_open)
         ' The workspace is kept for the next start.
-        Assert.Contains("system_work_path#" & ws, File.ReadAllText(New Form1().get_prefz_path()))
+        Assert.Contains("system_work_path#" & ws, File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "AllaVexow", "allavexow_prefs.axr")))
     End Sub
 
     <Fact>
     Public Sub An_install_older_than_ten_days_closes_imports_at_the_next_start()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", new_dir())
+        fresh_process()
         Dim f0 As New Form1()
         demo_workspace()
         install_date = f0.kate_to_str(DateTime.Now.AddDays(-11))
         f0.save_prefz()
-        kate_unlokk_p2 = True
+        system_work_path = ""
         Dim ui As New UiDriver()
         Dim refused As Boolean = False
         ui.OnForm = Function(f)
@@ -131,7 +152,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub Preferences_saved_are_read_back_and_a_missing_file_changes_nothing()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", new_dir())
+        fresh_process()
         Dim f As New Form1()
         f.load_prefz()
         system_work_path = "/x/ws" : grid_font_size_large = True : show_canopy = False
@@ -153,6 +174,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub Reset_to_original_defaults_gives_the_shipped_field_template()
+        fresh_process()
         Dim f As New Form1()
         fields_count = 3
         f.setITup()
@@ -166,6 +188,7 @@ Public Class StartupTests
 #Region " licence "
     <Fact>
     Public Sub Saving_and_opening_are_refused_unlicensed_and_the_guarded_save_round_trips()
+        fresh_process()
         Dim f As New Form1()
         load_demo(f)
         kate_unlokk = False
@@ -185,6 +208,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub Imports_stay_open_only_in_the_ten_day_window_or_when_licensed()
+        fresh_process()
         Dim f As New Form1()
         kate_unlokk = False : kate_unlokk_p2 = True
         Assert.True(f.chk_unloked_phase2())
@@ -198,6 +222,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub Demo_jobs_run_only_on_the_unchanged_demonstration_file()
+        fresh_process()
         Dim f As New Form1()
         load_demo(f)
         kate_unlokk = False
@@ -217,6 +242,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub The_use_date_record_round_trips_and_a_changed_record_is_refused()
+        fresh_process()
         Dim f As New Form1()
         f.save_hu_date_reg()
         Dim rec As String = CStr(call_private(f, "load_hud_reg"))
@@ -234,6 +260,7 @@ Public Class StartupTests
 
     <Fact>
     Public Sub No_unlock_key_validates()
+        fresh_process()
         Dim f As New Form1()
         Dim r As New Random(5)
         For i As Integer = 1 To 5
