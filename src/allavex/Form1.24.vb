@@ -13,7 +13,7 @@ Partial Public Class Form1
 
     Friend Sub dspar_ANIM()
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
-        Dim a, b, c As Integer
+        Dim a As Integer
 
         doing_a_current_hatched_true_shadoww = -1
         doing_a_current_hatched_trace_shadow = -1
@@ -35,16 +35,7 @@ Partial Public Class Form1
 
             If AA_bit_flag = False Then
 
-                If Not (m_bit Is Nothing) Then m_bit.Dispose()
-                If Not (m_gra Is Nothing) Then m_gra.Dispose()
-
-                m_bit = New Bitmap(m_bit_width, m_bit_height)
-                m_gra = Graphics.FromImage(m_bit)
-                m_gra.Clear(Color.White)
-
-                setup_display_arrayz()
-                update_work_spacee()
-                set_true_scrn_limits()
+                new_map_bitmap(Color.White)
                 If work_map_status = True Then
                     sx1 = (work_map_x1 - view_xx) / zoom_rrate
                     sy1 = (work_map_y1 - view_yy) / zoom_rrate
@@ -120,39 +111,7 @@ Partial Public Class Form1
 
                             If is_house_on_screen(a) = True Then
                                 'redraw shadow if required
-                                If house_rebuildd(a) = True Then
-                                    house_rebuildd(a) = False
-                                    Process_house_shadow(a)
-                                    ' Only outlines of three or more points are stored as
-                                    ' polygons. Otherwise the stored index and count for this
-                                    ' house are left unchanged.
-                                    If xya_plot_array_count > 2 Then
-                                        house_rebuild_index(a) = house_shad_xy_drawstak_count
-                                        house_rebuild_count(a) = xya_plot_array_count
-                                        For b = 0 To xya_plot_array_count - 1
-                                            chk_array("house_drawstak", 5, 1, False)
-                                            house_shad_xy_drawstakk(0, house_shad_xy_drawstak_count) = xya_plot_array(1, b)
-                                            house_shad_xy_drawstakk(1, house_shad_xy_drawstak_count) = xya_plot_array(2, b)
-                                            house_shad_xy_drawstak_count = house_shad_xy_drawstak_count + 1
-                                        Next b
-                                        houses_rebuild_area(a) = getarrayPolygonArea()
-                                    End If
-                                End If
-
-                                If house_rebuild_index(a) >= 0 Then
-                                    xya_plot_array_count = 0
-                                    chk_array("xya_redim", house_rebuild_count(a), -1, True)
-                                    For b = house_rebuild_index(a) To house_rebuild_index(a) + house_rebuild_count(a) - 1
-                                        xya_plot_array(0, xya_plot_array_count) = 0
-                                        xya_plot_array(1, xya_plot_array_count) = house_shad_xy_drawstakk(0, b)
-                                        ' House shadow Y is negated when copied back for drawing.
-                                        ' The trace and canopy stacks are copied back unchanged.
-                                        xya_plot_array(2, xya_plot_array_count) = house_shad_xy_drawstakk(1, b) * -1
-                                        xya_plot_array_count = xya_plot_array_count + 1
-                                    Next b
-                                    draw_house_shadow_arrayy(xya_plot_array_count, show_structure_shadow_hatch, False)
-
-                                End If
+                                dsp_house_shadow(a)
                             End If
                         Next a
                     End If
@@ -209,58 +168,7 @@ Partial Public Class Form1
                                 fields_svr_xyz = unpack_svr_xyz
                                 If fields_svr_mtypa = 0 Or fields_svr_mtypa = 1 Then
                                     decode_xyz_field_stringy(fields_svr_xyz)
-                                    'LOOP IN ZYX POINTS
-                                    If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
-                                        If trace_rebuild(a) = True Then
-                                            trace_rebuild(a) = False
-                                            process_into_alizon_tracee(time_is_local, a)
-
-                                            If sxya_plot_array_count > 2 Then
-                                                ' Rotation is applied before the points are stored,
-                                                ' so the cached stack already holds rotated points.
-                                                ' A change of rotation therefore only shows after
-                                                ' the rebuild flags are set again.
-                                                If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
-                                                trace_rebuild_index(a) = trace_shad_xy_drawstak_count
-                                                trace_rebuild_count(a) = sxya_plot_array_count
-                                                For b = 0 To sxya_plot_array_count - 1
-                                                    chk_array("trace_drawstak", 5, 1, False)
-                                                    trace_shad_xy_drawstakk(0, trace_shad_xy_drawstak_count) = sxya_plot_array(0, b)
-                                                    trace_shad_xy_drawstakk(1, trace_shad_xy_drawstak_count) = sxya_plot_array(1, b)
-                                                    trace_shad_xy_drawstak_count = trace_shad_xy_drawstak_count + 1
-                                                Next b
-                                            End If
-                                            ' The count is reset after copying, so the next tree
-                                            ' starts with an empty sxya array.
-                                            sxya_plot_array_count = 0
-
-                                        End If
-
-                                        If trace_rebuild_index(a) >= 0 Then
-                                            xya_plot_array_count = 0
-                                            chk_array("xya_redim", trace_rebuild_count(a), -1, True)
-                                            For b = trace_rebuild_index(a) To trace_rebuild_index(a) + trace_rebuild_count(a) - 1
-                                                xya_plot_array(0, xya_plot_array_count) = 0
-                                                xya_plot_array(1, xya_plot_array_count) = trace_shad_xy_drawstakk(0, b)
-                                                xya_plot_array(2, xya_plot_array_count) = trace_shad_xy_drawstakk(1, b)
-                                                xya_plot_array_count = xya_plot_array_count + 1
-                                            Next b
-
-                                            ' One stored outline is drawn once for each decoded
-                                            ' point of the tree, using that point's x and y.
-                                            For c = 0 To xyz_count - 1
-                                                draw_trace_arrayy(0, xya_plot_array_count, 1, xyz_array(0, c), xyz_array(1, c), show_trace_shadd_hatch)
-                                            Next c
-                                            If current_index = a Then
-                                                If current_vertex < 0 Then current_vertex = 0
-                                                If current_vertex >= xyz_count Then current_vertex = 0
-                                                doing_a_current_hatched_trace_shadow = a
-                                                doing_a_current_shadow_x = xyz_array(0, current_vertex)
-                                                doing_a_current_shadow_y = xyz_array(1, current_vertex)
-                                            End If
-                                        End If
-
-                                    End If
+                                    dsp_trace_shadow(a)
                                 End If
                             End If
                         End If
@@ -289,33 +197,7 @@ Partial Public Class Form1
                                     decode_xyz_field_stringy(fields_svr_xyz)
                                     'LOOP IN ZYX POINTS
                                     If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
-                                        If true_rebuildd(a) = True Then
-                                            true_rebuildd(a) = False
-                                            If universal_alt_azi_statuss = True Then
-                                                If pre_setup_tree_vars(a) = True Then
-                                                    setup_tree_varz(a)
-
-                                                    sxya_plot_array_count = 0
-                                                    create_new_shadow_outlinee(False, a, tree_stem_bx, tree_stem_by, tree_stem_tx, tree_stem_ty)
-
-
-                                                    If sxya_plot_array_count > 2 Then
-                                                        If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
-                                                        setup_tree_prox_rect_using_SXYA(a)
-                                                        true_rebuild_indexx(a) = true_shad_xy_drawstak_count
-                                                        true_rebuild_count(a) = sxya_plot_array_count
-                                                        For b = 0 To sxya_plot_array_count - 1
-                                                            chk_array("true_drawstak", 5, 1, False)
-                                                            true_shad_xy_drawstakk(0, true_shad_xy_drawstak_count) = sxya_plot_array(0, b)
-                                                            true_shad_xy_drawstakk(1, true_shad_xy_drawstak_count) = sxya_plot_array(1, b)
-
-                                                            true_shad_xy_drawstak_count = true_shad_xy_drawstak_count + 1
-                                                        Next b
-                                                        true_rebuild_area(a) = getarrayPolygonArea_sxy()
-                                                    End If
-                                                End If
-                                            End If
-                                        End If
+                                        rebuild_true_shadow(a)
                                     End If
                                     ' This is called for every tree of type 0 or 1 that is not
                                     ' disabled, whether or not a new outline was built this frame.
@@ -340,41 +222,7 @@ Partial Public Class Form1
                         If fields_svr_mtypa = 0 Or fields_svr_mtypa = 1 Then
 
                             decode_xyz_field_stringy(fields_svr_xyz)
-                            If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
-                                If canopy_rebuildd(a) = True Then
-
-                                    canopy_rebuildd(a) = False
-
-                                    If fields_svr_mtypa = 0 Or fields_svr_mtypa = 1 Then
-                                        loadup_new_canopy_offsetzxx(a, False, 72, 0)
-                                        If xya_plot_array_count > 2 Then
-                                            If mapsett_rot_flag = True Then rotate_xya_array(mapsett_rot_angla)
-                                            canopy_rebuild_indexx(a) = canopy_shad_xy_drawstak_count
-                                            canopy_rebuild_count(a) = xya_plot_array_count
-                                            For b = 0 To xya_plot_array_count - 1
-                                                chk_array("canopy_drawstak", 5, 1, False)
-                                                canopy_shad_xy_drawstakk(0, canopy_shad_xy_drawstak_count) = xya_plot_array(1, b)
-                                                canopy_shad_xy_drawstakk(1, canopy_shad_xy_drawstak_count) = xya_plot_array(2, b)
-                                                canopy_shad_xy_drawstak_count = canopy_shad_xy_drawstak_count + 1
-                                            Next b
-                                            canopy_rebuild_area(a) = getarrayPolygonArea()
-                                        End If
-                                    End If
-                                End If
-                                If canopy_rebuild_indexx(a) >= 0 Then
-                                    xya_plot_array_count = 0
-                                    chk_array("xya_redim", canopy_rebuild_count(a), -1, True)
-                                    For b = canopy_rebuild_indexx(a) To canopy_rebuild_indexx(a) + canopy_rebuild_count(a) - 1
-                                        xya_plot_array(0, xya_plot_array_count) = 0
-                                        xya_plot_array(1, xya_plot_array_count) = canopy_shad_xy_drawstakk(0, b)
-                                        xya_plot_array(2, xya_plot_array_count) = canopy_shad_xy_drawstakk(1, b)
-                                        xya_plot_array_count = xya_plot_array_count + 1
-                                    Next b
-                                    For c = 0 To xyz_count - 1
-                                        draw_canopy_array(a, 0, xya_plot_array_count, xyz_array(0, c), xyz_array(1, c), show_canopy_hatch, False)
-                                    Next c
-                                End If
-                            End If
+                            dsp_canopy_outline(a)
                         End If
                     Next a
                 End If
@@ -389,50 +237,7 @@ Partial Public Class Form1
                     fields_svr_xyz = unpack_svr_xyz
                     decode_xyz_field_stringy(fields_svr_xyz)
                     If xyz_count <> 0 And tree_centre_on_screen(a) = True Then
-                        For c = 0 To xyz_count - 1
-                            ' sx1 is reused here as the symbol radius, half of size_tree_symb in
-                            ' map units. For example, a size of 10 gives 5 * map_units_factor.
-                            sx1 = size_tree_symb / 2
-                            If show_tree_sym_fill = True Then
-                                If use_cat_sym_fill_colors = False Then
-                                    gp_brush.Color = Color.FromArgb(Clayer_systcoll(4))
-                                    draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0 * map_units_factor, gp_brush.Color)
-                                Else
-                                    If Not (tree_data_catt_col(a) = 0) Then
-                                        gp_brush.Color = Color.FromArgb(tree_data_catt_col(a))
-                                        draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0 * map_units_factor, gp_brush.Color)
-                                    End If
-                                End If
-                            End If
-                            gp_pen.Color = Color.FromArgb(Clayer_systcoll(5))
-                            gp_pen.Width = 2
-                            If use_cat_sym_ring_cols = True Then
-                                If Not (tree_data_catt_col(a) = 0) Then gp_pen.Color = Color.FromArgb(tree_data_catt_col(a))
-                            End If
-                            draw_circle_nostore(False, xyz_array(0, c), xyz_array(1, c) * -1, sx1 * map_units_factor)
-                            If show_tree_text = True Then
-                                Tree_txt = tree_data_tagg(a)
-                                If show_tree_text_type = True Then Tree_txt = tree_data_typa(a) & Tree_txt
-                                If show_tree_text_cat = True And tree_data_catt(a) <> "" Then Tree_txt = Tree_txt & "-" & tree_data_catt(a)
-                                gp_brush.Color = Color.FromArgb(Clayer_systcoll(6))
-                                ' Disabled trees get a "#" prefix and are never marked as errors.
-                                ' Trees that failed to load get "Error" on a new line in red.
-                                If fields_svr_disabledd = True Then
-                                    Tree_txt = "#" & Tree_txt
-                                Else
-                                    If tree_data_loadedd(a) = False Then
-                                        If Not (Tree_txt = "") Then Tree_txt = Tree_txt & nl
-                                        Tree_txt = Tree_txt & "Error"
-                                        gp_brush.Color = Color.Red
-                                    End If
-                                End If
-                                If Not (Tree_txt = "") Then
-                                    sx1 = size_tree_textt
-                                    sx2 = ofs_tree_text
-                                    draw_tag_text(show_tree_text_bggg, show_tree_text_bggg, Tree_txt, xyz_array(0, c), xyz_array(1, c) * -1, sx1, sx2, False)
-                                End If
-                            End If
-                        Next c
+                        dsp_tree_symbols(a)
                     End If
                 Next a
             End If
@@ -454,6 +259,228 @@ Partial Public Class Form1
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Makes m_bit anew at the map's size, cleared to back, and sets up the view for it.
+    ''' </summary>
+    Private Sub new_map_bitmap(ByVal back As Color)
+        If Not (m_bit Is Nothing) Then m_bit.Dispose()
+        If Not (m_gra Is Nothing) Then m_gra.Dispose()
+
+        m_bit = New Bitmap(m_bit_width, m_bit_height)
+        m_gra = Graphics.FromImage(m_bit)
+        m_gra.Clear(back)
+
+        setup_display_arrayz()
+        update_work_spacee()
+        set_true_scrn_limits()
+    End Sub
+
+    ''' <summary>
+    ''' Builds house a's shadow outline into the house draw stack while its rebuild flag is set,
+    ''' then draws it.
+    ''' </summary>
+    Private Sub dsp_house_shadow(ByVal a As Integer)
+        Dim b As Integer
+        If house_rebuildd(a) = True Then
+            house_rebuildd(a) = False
+            Process_house_shadow(a)
+            ' Only outlines of three or more points are stored as
+            ' polygons. Otherwise the stored index and count for this
+            ' house are left unchanged.
+            If xya_plot_array_count > 2 Then
+                house_rebuild_index(a) = house_shad_xy_drawstak_count
+                house_rebuild_count(a) = xya_plot_array_count
+                For b = 0 To xya_plot_array_count - 1
+                    chk_array("house_drawstak", 5, 1, False)
+                    house_shad_xy_drawstakk(0, house_shad_xy_drawstak_count) = xya_plot_array(1, b)
+                    house_shad_xy_drawstakk(1, house_shad_xy_drawstak_count) = xya_plot_array(2, b)
+                    house_shad_xy_drawstak_count = house_shad_xy_drawstak_count + 1
+                Next b
+                houses_rebuild_area(a) = getarrayPolygonArea()
+            End If
+        End If
+
+        If house_rebuild_index(a) >= 0 Then
+            load_xya_from_drawstak(house_shad_xy_drawstakk, house_rebuild_index(a), house_rebuild_count(a), -1)
+            draw_house_shadow_arrayy(xya_plot_array_count, show_structure_shadow_hatch, False)
+
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds tree a's trace shadow into its draw stack while its rebuild flag is set, then draws it
+    ''' at each of the tree's points and keeps the current tree's for hatching.
+    ''' </summary>
+    Private Sub dsp_trace_shadow(ByVal a As Integer)
+        Dim b, c As Integer
+        'LOOP IN ZYX POINTS
+        If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
+            If trace_rebuild(a) = True Then
+                trace_rebuild(a) = False
+                process_into_alizon_tracee(time_is_local, a)
+
+                If sxya_plot_array_count > 2 Then
+                    ' Rotation is applied before the points are stored,
+                    ' so the cached stack already holds rotated points.
+                    ' A change of rotation therefore only shows after
+                    ' the rebuild flags are set again.
+                    If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
+                    trace_rebuild_index(a) = trace_shad_xy_drawstak_count
+                    trace_rebuild_count(a) = sxya_plot_array_count
+                    For b = 0 To sxya_plot_array_count - 1
+                        chk_array("trace_drawstak", 5, 1, False)
+                        trace_shad_xy_drawstakk(0, trace_shad_xy_drawstak_count) = sxya_plot_array(0, b)
+                        trace_shad_xy_drawstakk(1, trace_shad_xy_drawstak_count) = sxya_plot_array(1, b)
+                        trace_shad_xy_drawstak_count = trace_shad_xy_drawstak_count + 1
+                    Next b
+                End If
+                ' The count is reset after copying, so the next tree
+                ' starts with an empty sxya array.
+                sxya_plot_array_count = 0
+
+            End If
+
+            If trace_rebuild_index(a) >= 0 Then
+                load_xya_from_drawstak(trace_shad_xy_drawstakk, trace_rebuild_index(a), trace_rebuild_count(a), 1)
+
+                ' One stored outline is drawn once for each decoded
+                ' point of the tree, using that point's x and y.
+                For c = 0 To xyz_count - 1
+                    draw_trace_arrayy(0, xya_plot_array_count, 1, xyz_array(0, c), xyz_array(1, c), show_trace_shadd_hatch)
+                Next c
+                If current_index = a Then
+                    If current_vertex < 0 Then current_vertex = 0
+                    If current_vertex >= xyz_count Then current_vertex = 0
+                    doing_a_current_hatched_trace_shadow = a
+                    doing_a_current_shadow_x = xyz_array(0, current_vertex)
+                    doing_a_current_shadow_y = xyz_array(1, current_vertex)
+                End If
+            End If
+
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds tree a's true shadow outline into its draw stack while its rebuild flag is set.
+    ''' </summary>
+    Private Sub rebuild_true_shadow(ByVal a As Integer)
+        Dim b As Integer
+        If true_rebuildd(a) = True Then
+            true_rebuildd(a) = False
+            If universal_alt_azi_statuss = True Then
+                If pre_setup_tree_vars(a) = True Then
+                    setup_tree_varz(a)
+
+                    sxya_plot_array_count = 0
+                    create_new_shadow_outlinee(False, a, tree_stem_bx, tree_stem_by, tree_stem_tx, tree_stem_ty)
+
+
+                    If sxya_plot_array_count > 2 Then
+                        If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
+                        setup_tree_prox_rect_using_SXYA(a)
+                        true_rebuild_indexx(a) = true_shad_xy_drawstak_count
+                        true_rebuild_count(a) = sxya_plot_array_count
+                        For b = 0 To sxya_plot_array_count - 1
+                            chk_array("true_drawstak", 5, 1, False)
+                            true_shad_xy_drawstakk(0, true_shad_xy_drawstak_count) = sxya_plot_array(0, b)
+                            true_shad_xy_drawstakk(1, true_shad_xy_drawstak_count) = sxya_plot_array(1, b)
+
+                            true_shad_xy_drawstak_count = true_shad_xy_drawstak_count + 1
+                        Next b
+                        true_rebuild_area(a) = getarrayPolygonArea_sxy()
+                    End If
+                End If
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds tree a's canopy outline into its draw stack while its rebuild flag is set, then draws it
+    ''' at each of the tree's points.
+    ''' </summary>
+    Private Sub dsp_canopy_outline(ByVal a As Integer)
+        Dim b, c As Integer
+        If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
+            If canopy_rebuildd(a) = True Then
+
+                canopy_rebuildd(a) = False
+
+                If fields_svr_mtypa = 0 Or fields_svr_mtypa = 1 Then
+                    loadup_new_canopy_offsetzxx(a, False, 72, 0)
+                    If xya_plot_array_count > 2 Then
+                        If mapsett_rot_flag = True Then rotate_xya_array(mapsett_rot_angla)
+                        canopy_rebuild_indexx(a) = canopy_shad_xy_drawstak_count
+                        canopy_rebuild_count(a) = xya_plot_array_count
+                        For b = 0 To xya_plot_array_count - 1
+                            chk_array("canopy_drawstak", 5, 1, False)
+                            canopy_shad_xy_drawstakk(0, canopy_shad_xy_drawstak_count) = xya_plot_array(1, b)
+                            canopy_shad_xy_drawstakk(1, canopy_shad_xy_drawstak_count) = xya_plot_array(2, b)
+                            canopy_shad_xy_drawstak_count = canopy_shad_xy_drawstak_count + 1
+                        Next b
+                        canopy_rebuild_area(a) = getarrayPolygonArea()
+                    End If
+                End If
+            End If
+            If canopy_rebuild_indexx(a) >= 0 Then
+                load_xya_from_drawstak(canopy_shad_xy_drawstakk, canopy_rebuild_indexx(a), canopy_rebuild_count(a), 1)
+                For c = 0 To xyz_count - 1
+                    draw_canopy_array(a, 0, xya_plot_array_count, xyz_array(0, c), xyz_array(1, c), show_canopy_hatch, False)
+                Next c
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws tree a's symbol, and its text where shown, at each of its points.
+    ''' </summary>
+    Private Sub dsp_tree_symbols(ByVal a As Integer)
+        Dim c As Integer
+        For c = 0 To xyz_count - 1
+            ' sx1 is reused here as the symbol radius, half of size_tree_symb in
+            ' map units. For example, a size of 10 gives 5 * map_units_factor.
+            sx1 = size_tree_symb / 2
+            If show_tree_sym_fill = True Then
+                If use_cat_sym_fill_colors = False Then
+                    gp_brush.Color = Color.FromArgb(Clayer_systcoll(4))
+                    draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0 * map_units_factor, gp_brush.Color)
+                Else
+                    If Not (tree_data_catt_col(a) = 0) Then
+                        gp_brush.Color = Color.FromArgb(tree_data_catt_col(a))
+                        draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0 * map_units_factor, gp_brush.Color)
+                    End If
+                End If
+            End If
+            gp_pen.Color = Color.FromArgb(Clayer_systcoll(5))
+            gp_pen.Width = 2
+            If use_cat_sym_ring_cols = True Then
+                If Not (tree_data_catt_col(a) = 0) Then gp_pen.Color = Color.FromArgb(tree_data_catt_col(a))
+            End If
+            draw_circle_nostore(False, xyz_array(0, c), xyz_array(1, c) * -1, sx1 * map_units_factor)
+            If show_tree_text = True Then
+                Tree_txt = tree_data_tagg(a)
+                If show_tree_text_type = True Then Tree_txt = tree_data_typa(a) & Tree_txt
+                If show_tree_text_cat = True And tree_data_catt(a) <> "" Then Tree_txt = Tree_txt & "-" & tree_data_catt(a)
+                gp_brush.Color = Color.FromArgb(Clayer_systcoll(6))
+                ' Disabled trees get a "#" prefix and are never marked as errors.
+                ' Trees that failed to load get "Error" on a new line in red.
+                If fields_svr_disabledd = True Then
+                    Tree_txt = "#" & Tree_txt
+                Else
+                    If tree_data_loadedd(a) = False Then
+                        If Not (Tree_txt = "") Then Tree_txt = Tree_txt & nl
+                        Tree_txt = Tree_txt & "Error"
+                        gp_brush.Color = Color.Red
+                    End If
+                End If
+                If Not (Tree_txt = "") Then
+                    sx1 = size_tree_textt
+                    sx2 = ofs_tree_text
+                    draw_tag_text(show_tree_text_bggg, show_tree_text_bggg, Tree_txt, xyz_array(0, c), xyz_array(1, c) * -1, sx1, sx2, False)
+                End If
+            End If
+        Next c
     End Sub
 
     ''' <summary>

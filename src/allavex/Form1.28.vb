@@ -14,7 +14,7 @@ Partial Public Class Form1
     Private Sub dspar()
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
         If mpb.Width <= 30 Or mpb.Height <= 30 Then Exit Sub
-        Dim a, b, c As Integer
+        Dim a, c As Integer
 
         map_running = True
         doing_a_current_hatched_true_shadoww = -1
@@ -32,15 +32,7 @@ Partial Public Class Form1
         ' The box keeps showing the last finished map while this one is drawn, since DoEvents
         ' repaints it.
         If Not (c_bit Is Nothing) Then mpb.Image = c_bit
-        If Not (m_bit Is Nothing) Then m_bit.Dispose()
-        If Not (m_gra Is Nothing) Then m_gra.Dispose()
-        m_bit = New Bitmap(m_bit_width, m_bit_height)
-        m_gra = Graphics.FromImage(m_bit)
-        m_gra.Clear(Color.Azure)
-
-        setup_display_arrayz()
-        update_work_spacee()
-        set_true_scrn_limits()
+        new_map_bitmap(Color.Azure)
         update_area_statz()
         update_house_stats()
         If work_map_status = True Then
@@ -68,27 +60,7 @@ Partial Public Class Form1
         If (show_structure_shadow_hatch Or show_structure_shadow_line) = True And houses_count <> 0 Then
             If calc_alt_and_lan_check_sm2(False, time_is_local, cmin, cday, cmonth) = True Then
                 For a = 0 To houses_count - 1
-                    If houses_legall(a) = 0 And is_house_on_screen(a) = True Then
-                        If house_rebuildd(a) = True Then
-                            house_rebuildd(a) = False
-                            Process_house_shadow(a)
-                            If xya_plot_array_count > 2 Then
-                                house_rebuild_index(a) = house_shad_xy_drawstak_count
-                                house_rebuild_count(a) = xya_plot_array_count
-                                For b = 0 To xya_plot_array_count - 1
-                                    chk_array("house_drawstak", 5, 1, False)
-                                    house_shad_xy_drawstakk(0, house_shad_xy_drawstak_count) = xya_plot_array(1, b)
-                                    house_shad_xy_drawstakk(1, house_shad_xy_drawstak_count) = xya_plot_array(2, b)
-                                    house_shad_xy_drawstak_count = house_shad_xy_drawstak_count + 1
-                                Next b
-                                houses_rebuild_area(a) = getarrayPolygonArea()
-                            End If
-                        End If
-                        If house_rebuild_index(a) >= 0 Then
-                            load_xya_from_drawstak(house_shad_xy_drawstakk, house_rebuild_index(a), house_rebuild_count(a), -1)
-                            draw_house_shadow_arrayy(xya_plot_array_count, show_structure_shadow_hatch, False)
-                        End If
-                    End If
+                    If houses_legall(a) = 0 And is_house_on_screen(a) = True Then dsp_house_shadow(a)
                 Next a
             End If
             ' Structures stand on their own shadow, so their footprint is cleared of it.
@@ -118,38 +90,7 @@ Partial Public Class Form1
         'DRAW trace SHADOW
         If show_trace_shadd = True Then
             For a = 0 To data_count - 1
-                If tree_data_catt_nsgggg(a) = 0 And load_tree_xyz(a) = True Then
-                    If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
-                        If trace_rebuild(a) = True Then
-                            trace_rebuild(a) = False
-                            process_into_alizon_tracee(time_is_local, a)
-                            If sxya_plot_array_count > 2 Then
-                                If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
-                                trace_rebuild_index(a) = trace_shad_xy_drawstak_count
-                                trace_rebuild_count(a) = sxya_plot_array_count
-                                For b = 0 To sxya_plot_array_count - 1
-                                    chk_array("trace_drawstak", 5, 1, False)
-                                    trace_shad_xy_drawstakk(0, trace_shad_xy_drawstak_count) = sxya_plot_array(0, b)
-                                    trace_shad_xy_drawstakk(1, trace_shad_xy_drawstak_count) = sxya_plot_array(1, b)
-                                    trace_shad_xy_drawstak_count = trace_shad_xy_drawstak_count + 1
-                                Next b
-                            End If
-                            sxya_plot_array_count = 0
-                        End If
-                        If trace_rebuild_index(a) >= 0 Then
-                            load_xya_from_drawstak(trace_shad_xy_drawstakk, trace_rebuild_index(a), trace_rebuild_count(a), 1)
-                            For c = 0 To xyz_count - 1
-                                draw_trace_arrayy(0, xya_plot_array_count, 1, xyz_array(0, c), xyz_array(1, c), show_trace_shadd_hatch)
-                            Next c
-                            If current_index = a Then
-                                If current_vertex < 0 Or current_vertex >= xyz_count Then current_vertex = 0
-                                doing_a_current_hatched_trace_shadow = a
-                                doing_a_current_shadow_x = xyz_array(0, current_vertex)
-                                doing_a_current_shadow_y = xyz_array(1, current_vertex)
-                            End If
-                        End If
-                    End If
-                End If
+                If tree_data_catt_nsgggg(a) = 0 And load_tree_xyz(a) = True Then dsp_trace_shadow(a)
             Next a
         End If
 
@@ -164,29 +105,7 @@ Partial Public Class Form1
                     ' A closed line keeps its shadow outline in map position, not about a vertex.
                     If fields_svr_mtypa = 3 And fields_svr_disabledd = False Then draw_true_line_closed_shadoww(a)
                     If load_tree_xyz(a) = True Then
-                        If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True And true_rebuildd(a) = True Then
-                            true_rebuildd(a) = False
-                            If universal_alt_azi_statuss = True Then
-                                If pre_setup_tree_vars(a) = True Then
-                                    setup_tree_varz(a)
-                                    sxya_plot_array_count = 0
-                                    create_new_shadow_outlinee(False, a, tree_stem_bx, tree_stem_by, tree_stem_tx, tree_stem_ty)
-                                    If sxya_plot_array_count > 2 Then
-                                        If mapsett_rot_flag = True Then rotate_sxya_arrayyx(mapsett_rot_angla)
-                                        setup_tree_prox_rect_using_SXYA(a)
-                                        true_rebuild_indexx(a) = true_shad_xy_drawstak_count
-                                        true_rebuild_count(a) = sxya_plot_array_count
-                                        For b = 0 To sxya_plot_array_count - 1
-                                            chk_array("true_drawstak", 5, 1, False)
-                                            true_shad_xy_drawstakk(0, true_shad_xy_drawstak_count) = sxya_plot_array(0, b)
-                                            true_shad_xy_drawstakk(1, true_shad_xy_drawstak_count) = sxya_plot_array(1, b)
-                                            true_shad_xy_drawstak_count = true_shad_xy_drawstak_count + 1
-                                        Next b
-                                        true_rebuild_area(a) = getarrayPolygonArea_sxy()
-                                    End If
-                                End If
-                            End If
-                        End If
+                        If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then rebuild_true_shadow(a)
                         draw_true_shadoww(a)
                     End If
                 End If
@@ -199,30 +118,7 @@ Partial Public Class Form1
                 fields_svr_mtypa = unpack_svr_mtypa
                 If (fields_svr_mtypa = 0 Or fields_svr_mtypa = 1) Then
                     decode_xyz_field_stringy(unpack_svr_xyz)
-                    If tree_centre_on_screen(a) = True And tree_data_loadedd(a) = True Then
-                        If canopy_rebuildd(a) = True Then
-                            canopy_rebuildd(a) = False
-                            loadup_new_canopy_offsetzxx(a, False, 72, 0)
-                            If xya_plot_array_count > 2 Then
-                                If mapsett_rot_flag = True Then rotate_xya_array(mapsett_rot_angla)
-                                canopy_rebuild_indexx(a) = canopy_shad_xy_drawstak_count
-                                canopy_rebuild_count(a) = xya_plot_array_count
-                                For b = 0 To xya_plot_array_count - 1
-                                    chk_array("canopy_drawstak", 5, 1, False)
-                                    canopy_shad_xy_drawstakk(0, canopy_shad_xy_drawstak_count) = xya_plot_array(1, b)
-                                    canopy_shad_xy_drawstakk(1, canopy_shad_xy_drawstak_count) = xya_plot_array(2, b)
-                                    canopy_shad_xy_drawstak_count = canopy_shad_xy_drawstak_count + 1
-                                Next b
-                                canopy_rebuild_area(a) = getarrayPolygonArea()
-                            End If
-                        End If
-                        If canopy_rebuild_indexx(a) >= 0 Then
-                            load_xya_from_drawstak(canopy_shad_xy_drawstakk, canopy_rebuild_indexx(a), canopy_rebuild_count(a), 1)
-                            For c = 0 To xyz_count - 1
-                                draw_canopy_array(a, 0, xya_plot_array_count, xyz_array(0, c), xyz_array(1, c), show_canopy_hatch, False)
-                            Next c
-                        End If
-                    End If
+                    dsp_canopy_outline(a)
                 End If
             Next a
         End If
@@ -254,34 +150,7 @@ Partial Public Class Form1
                     Next c
                     If fields_svr_mtypa = 3 Then draw_line(-1, False, xyz_array(0, xyz_count - 1), xyz_array(1, xyz_count - 1) * -1, xyz_array(0, 0), xyz_array(1, 0) * -1, 0, 0)
                 End If
-                For c = 0 To xyz_count - 1
-                    sx1 = size_tree_symb / 2
-                    If show_tree_sym_fill = True Then
-                        If use_cat_sym_fill_colors = False Then
-                            draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0, Color.FromArgb(Clayer_systcoll(4)))
-                        ElseIf tree_data_catt_col(a) <> 0 Then
-                            draw_donut_or_circlee(xyz_array(0, c), xyz_array(1, c), sx1 * map_units_factor, 0, Color.FromArgb(tree_data_catt_col(a)))
-                        End If
-                    End If
-                    gp_pen.Color = Color.FromArgb(Clayer_systcoll(5))
-                    gp_pen.Width = 2
-                    If use_cat_sym_ring_cols = True And tree_data_catt_col(a) <> 0 Then gp_pen.Color = Color.FromArgb(tree_data_catt_col(a))
-                    draw_circle_nostore(False, xyz_array(0, c), xyz_array(1, c) * -1, sx1 * map_units_factor)
-                    If show_tree_text = True Then
-                        Tree_txt = tree_data_tagg(a)
-                        If show_tree_text_type = True Then Tree_txt = tree_data_typa(a) & Tree_txt
-                        If show_tree_text_cat = True And tree_data_catt(a) <> "" Then Tree_txt = Tree_txt & "-" & tree_data_catt(a)
-                        gp_brush.Color = Color.FromArgb(Clayer_systcoll(6))
-                        If fields_svr_disabledd = True Then
-                            Tree_txt = "#" & Tree_txt
-                        ElseIf tree_data_loadedd(a) = False Then
-                            If Not (Tree_txt = "") Then Tree_txt = Tree_txt & nl
-                            Tree_txt = Tree_txt & "Error"
-                            gp_brush.Color = Color.Red
-                        End If
-                        If Not (Tree_txt = "") Then draw_tag_text(show_tree_text_bggg, show_tree_text_bggg, Tree_txt, xyz_array(0, c), xyz_array(1, c) * -1, size_tree_textt, ofs_tree_text, False)
-                    End If
-                Next c
+                dsp_tree_symbols(a)
                 ' The current vertex of the current tree carries the pick marker.
                 If current_index = a Then
                     If current_vertex < 0 Or current_vertex >= xyz_count Then current_vertex = 0
@@ -353,6 +222,8 @@ Partial Public Class Form1
         For b As Integer = sindex To sindex + scount - 1
             xya_plot_array(0, xya_plot_array_count) = 0
             xya_plot_array(1, xya_plot_array_count) = stak(0, b)
+            ' House shadow Y is negated when copied back for drawing.
+            ' The trace and canopy stacks are copied back unchanged.
             xya_plot_array(2, xya_plot_array_count) = stak(1, b) * ysign
             xya_plot_array_count = xya_plot_array_count + 1
         Next b
