@@ -472,7 +472,7 @@ Partial Public Class Form1
         If data_count <= 0 Then Exit Sub
         If inf < 0 Then Exit Sub
         chk_array("data", spaceneeded + 1, spaceneeded + 1, False)
-        If inf < data_count - 1 Then
+        If inf < data_count Then
             ' Rows are shifted from the end down to inf so each is copied before its slot is
             ' overwritten. With 10 rows, inf 4 and 2 slots, rows 4 to 9 move to 6 to 11 and the
             ' count becomes 12.

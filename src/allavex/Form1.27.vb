@@ -215,7 +215,6 @@ Partial Public Class Form1
         fields_controldata22(k) = Color.Green.ToArgb & "~" & Color.Blue.ToArgb & "~" & Color.Gray.ToArgb & "~" & Color.Red.ToArgb & "~"
         fields_controldata33(k) = "3~5~8~1~"
         fields_controldata4(k) = "0~0~0~0~"
-        changez_field_settings = False
     End Sub
 
 #End Region

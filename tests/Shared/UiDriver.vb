@@ -40,7 +40,8 @@ Public Class UiDriver
     End Sub
 
     Private Sub OnTick(sender As Object, e As EventArgs)
-        Dim forms = Application.OpenForms.Cast(Of Form)().ToList()
+        ' Only this thread's forms: others belong to other runs.
+        Dim forms = Application.OpenForms.Cast(Of Form)().Where(Function(q) Not q.InvokeRequired).ToList()
         ' A tick inside a box's own loop comes while the program waits on that box: other forms
         ' are handed on only from the program's main loop, once it has settled.
         Dim inBox = forms.Any(Function(b) b.GetType().Name = "MessageBoxForm")

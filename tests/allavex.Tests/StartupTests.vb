@@ -7,6 +7,12 @@ Imports Xunit
 ' gates of an unlicensed copy with the jobs they guard. Module state is shared, so each test
 ' sets what it reads.
 Public Class StartupTests
+    Implements IDisposable
+
+    ''' <summary>Other tests make their forms as in a process that has not started the program.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        fresh_process()
+    End Sub
 
     Private Shared Function call_private(o As Object, name As String, ParamArray args() As Object) As Object
         Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, args)
@@ -69,40 +75,40 @@ Public Class StartupTests
         Dim kept_open As Boolean = False
         Dim counts As String = ""
         ui.Answer = Function(t) If(t.Contains("work folder"), DialogResult.No, If(t.Contains("changes to the DATABASE"), DialogResult.No, DialogResult.OK))
+        ' The driver hands on the first open form; the dialogs the start opens over the main
+        ' window are found among the open forms.
         ui.OnForm = Function(f)
-                        If f.GetType().Name = "DialogForm" Then
-                            ' The folder box: the user picks parent.
-                            Dim fbd As Object = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                            fbd.GetType().GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(fbd, parent)
-                            f.DialogResult = DialogResult.OK
-                            ' The test host is not the program's folder, so its SYSFILES and RSCFILES
-                            ' are put where the start copies them.
-                            For Each fold In {"SYSFILES|System", "RSCFILES|Demo_Files"}
-                                Dim sd As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), fold.Split("|"c)(0))
-                                Directory.CreateDirectory(ws & "\" & fold.Split("|"c)(1))
-                                For Each fp In Directory.GetFiles(sd)
-                                    File.Copy(fp, ws & "\" & fold.Split("|"c)(1) & "\" & Path.GetFileName(fp))
+                        Dim others = Application.OpenForms.Cast(Of Form)().Where(Function(g) g IsNot f AndAlso g.Visible AndAlso Not g.InvokeRequired).ToList()
+                        For Each g In others
+                            If g.GetType().Name = "DialogForm" Then
+                                ' The folder box: the user picks parent.
+                                Dim fbd As Object = g.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g)
+                                fbd.GetType().GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(fbd, parent)
+                                ' The test host is not the program's folder, so its SYSFILES and RSCFILES
+                                ' are put where the start copies them.
+                                For Each fold In {"SYSFILES|System", "RSCFILES|Demo_Files"}
+                                    Dim sd As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), fold.Split("|"c)(0))
+                                    Directory.CreateDirectory(ws & "\" & fold.Split("|"c)(1))
+                                    For Each fp In Directory.GetFiles(sd)
+                                        File.Copy(fp, ws & "\" & fold.Split("|"c)(1) & "\" & Path.GetFileName(fp))
+                                    Next
                                 Next
-                            Next
-                            Return True
-                        End If
-                        If TypeOf f Is start_io Then
-                            demo_asked = True
-                            CType(f, start_io).Button2.PerformClick()
-                            Return True
-                        End If
-                        If TypeOf f Is Form1 AndAlso demo_asked AndAlso Not map_running Then
-                            ticks += 1
-                            If ticks < 3 Then Return False
-                            counts = data_count & "," & areas_countt & "," & pt_count & "," & houses_count & "," & CType(f, Form1).cb_mode.Items.Count
-                            changez_database = True
-                            f.Close()
-                            kept_open = f.Visible
-                            changez_database = False
-                            f.Close()
-                            Return True
-                        End If
-                        Return False
+                                g.DialogResult = DialogResult.OK
+                            ElseIf TypeOf g Is start_io Then
+                                demo_asked = True
+                                CType(g, start_io).Button2.PerformClick()
+                            End If
+                        Next
+                        If others.Count > 0 OrElse Not TypeOf f Is Form1 OrElse Not demo_asked OrElse map_running Then Return False
+                        ticks += 1
+                        If ticks < 3 Then Return False
+                        counts = data_count & "," & areas_countt & "," & pt_count & "," & houses_count & "," & CType(f, Form1).cb_mode.Items.Count
+                        changez_database = True
+                        f.Close()
+                        kept_open = f.Visible
+                        changez_database = False
+                        f.Close()
+                        Return True
                     End Function
         ui.RunEntryPoint(GetType(Form1).Assembly, 120)
 
@@ -132,12 +138,14 @@ Public Class StartupTests
         system_work_path = ""
         Dim ui As New UiDriver()
         Dim refused As Boolean = False
+        Dim skipped As Boolean = False
         ui.OnForm = Function(f)
-                        If TypeOf f Is start_io Then
-                            CType(f, start_io).Button4.PerformClick()
-                            Return True
-                        End If
-                        If TypeOf f Is Form1 Then
+                        For Each g In Application.OpenForms.OfType(Of start_io)().ToList()
+                            skipped = True
+                            g.Button4.PerformClick()
+                            Return False
+                        Next
+                        If TypeOf f Is Form1 AndAlso skipped Then
                             refused = Not CType(f, Form1).chk_unloked_phase2()
                             f.Close()
                             Return True
