@@ -7,8 +7,17 @@ Imports Xunit
 ' analyzer, the location and settings dialogs and the list's menus, each run through the
 ' program's own handlers on files made here. Module state is shared, so each test sets what it reads.
 Public Class JobTests
+    Implements IDisposable
 
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    ' The main window a test used belongs to that test's threads: the next test gets a new one,
+    ' made as the start makes it.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim forms = GetType(Form1).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        forms.GetType().GetField("m_Form1", Flags).SetValue(forms, Nothing)
+        ignore_dsp_map_edit_list = True
+    End Sub
 
     Private Shared Function call_private(o As Object, name As String, ParamArray args() As Object) As Object
         Return o.GetType().GetMethod(name, Flags).Invoke(o, args)
@@ -35,8 +44,26 @@ Public Class JobTests
 
     ' A work space as the first start leaves it, with the demonstration file loaded in the main window.
     Private Shared Function demo_site() As Form1
+        work_space()
+        Dim f As Form1 = main_form()
+        ' What the main window's Load sets before its setup.
+        LOCKBIT_make_lookup_table()
+        set_system_opa_defaults() : set_ana_default_kolars_and_range() : set_system_col_defaults()
+        set_layer_name_defaults() : set_layer_col_defaults()
+        For m As Integer = 0 To 11
+            months(m) = Globalization.CultureInfo.InvariantCulture.DateTimeFormat.GetMonthName(m + 1)
+            months_dc(m) = CByte(DateTime.DaysInMonth(2019, m + 1))
+        Next
+        f.setITup()
+        f.process_io_screen(30)
+        Assert.Equal(4, data_count)
+        Return f
+    End Function
+
+    Private Shared Sub work_space()
         system_work_path = Path.Combine(Path.GetTempPath(), "h8_" & Guid.NewGuid().ToString("N"))
-        For Each d In {"Demo_Files", "System", "Active", "CAD_Export"}
+        current_dump_folder_pathh = system_work_path & "\Active\Scans"
+        For Each d In {"Demo_Files", "System", "Active", "Active\Scans", "CAD_Export"}
             Directory.CreateDirectory(system_work_path & "\" & d)
         Next
         For Each fnam In {"base_dxf.axr", "system_fields.sjt", "help_file.axr"}
@@ -48,13 +75,7 @@ Public Class JobTests
         Dim demf As String = system_work_path & "\Demo_Files\ArbShad_Demo_Database.asd"
         File.Copy(shipped("RSCFILES", "ArbShad_Demo_Database.asd"), demf)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", system_work_path)
-        Dim f As Form1 = main_form()
-        f.setITup()
-        set_layer_name_defaults() : set_layer_col_defaults()
-        f.process_io_screen(30)
-        Assert.Equal(4, data_count)
-        Return f
-    End Function
+    End Sub
 
     ' Runs a dialog of the program as its caller opens it, with job on it once it shows.
     Private Shared Function with_dialog(Of T As Form)(make As Func(Of T), job As Action(Of T), Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
@@ -78,7 +99,6 @@ Public Class JobTests
                                    click(c.Button10) : click(c.bs_but)
                                    click(c.Button2) : click(c.Button11)
                                End Sub)
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, msgs))
         Dim scr As String = get_default_autocad_script_path(), dxf As String = get_default_autocad_dxf_path()
         Assert.Equal({"allavex: Build Completed.", "allavex: Build Completed."}, msgs)
         Dim lines = File.ReadAllLines(scr)
@@ -86,11 +106,9 @@ Public Class JobTests
         Assert.Contains("-layer", lines)
         Dim d As New dxf_form()
         Dim ok = CBool(call_private(d, "load_dxf_filee", dxf))
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, msgs) & nl & d.abox_tb.Text)
         Assert.True(ok)
         Assert.True(lipoo_total > 10)
         Assert.Contains(nlayers.Take(total_nlayers), Function(n) n = Clayer_layername(1).ToUpper() & "_A")
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, msgs) & nl & d.abox_tb.Text)
     End Sub
 #End Region
 
@@ -113,7 +131,6 @@ Public Class JobTests
                                    ia.ia_hgt_cb.Text = "hgt"
                                    click(ia.Button1)
                                End Sub)
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, msgs) & nl & data_count & nl & String.Join(nl, data.Take(data_count)))
         Assert.Equal(2, data_count)
         unpack_data_linea(data(0))
         Assert.Equal("Oak", get_raw_name_data("name", False))
@@ -138,7 +155,6 @@ Public Class JobTests
     Public Sub Old_allavexow_import_takes_every_tree_area_and_point_and_the_plan()
         Dim f As Form1 = demo_site()
         Assert.Equal(0, CInt(f.load_original_allavexow_file(old_demo())))
-        File.WriteAllText("/tmp/H8/out.txt", data_count & nl & String.Join(nl, data.Take(data_count)) & nl & areas_countt & "/" & pt_count & "/" & map_bitmap_status)
         Assert.Equal(2, data_count)
         unpack_data_linea(data(0))
         Assert.Equal("19", get_raw_name_data("height", False))
@@ -171,6 +187,291 @@ Public Class JobTests
         Assert.Equal("20000x4000y0z", unpack_svr_xyz)
         Assert.Equal(0, areas_countt + pt_count + houses_count)
         Assert.Equal("", database_path)
+    End Sub
+
+#End Region
+
+    ' Runs job on the first form of type T that shows, from within its own modal loop.
+    Private Shared Sub on_show(Of T As Form)(job As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Exit Sub
+                                tm.Stop()
+                                job(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
+#Region " analyzer "
+    <Fact>
+    Public Sub Analyzer_scan_writes_its_file_draws_the_chart_and_exports_image_and_21st_table()
+        Dim png As String = temp_file(".bmp")
+        Dim table As String = "", title As String = "", scan As String = ""
+        Dim f As Form1 = demo_site()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(
+            Sub()
+                click(f.Button44)
+                Assert.True(ANAZA.Visible)
+                on_show(Of new_scan)(Sub(ns)
+                                         ns.scan_name_tb.Text = "h8"
+                                         ns.sr_60_rb.Checked = True
+                                         ns.targ_clb.SetItemChecked(0, True)
+                                         click(ns.ss_but)
+                                     End Sub)
+                click(ANAZA.scan_but)
+                scan = Path.Combine(current_dump_folder_pathh, "h8_Garden.ssf")
+                on_show(Of scan_setts)(Sub(ss)
+                                           ss.ana_tit_tb.Text = "Garden shade"
+                                           click(ss.ss_but)
+                                       End Sub)
+                click(ANAZA.setts_but)
+                title = shadow.ana_grid_title1
+                answer_files(ANAZA.sfd, png)
+                click(ANAZA.ToolStripMenuItem14)
+                click(ANAZA.ExportOverlapFor21stMonthToClipboardToolStripMenuItem)
+                table = Clipboard.GetText()
+                ANAZA.Close()
+                ' Closing shows the main window again; both go with this test's thread.
+                f.Dispose()
+                ANAZA.Dispose()
+            End Sub)
+        ANAZA = New ana_form()
+        Assert.True(File.Exists(scan))
+        Assert.Equal("Garden shade", title)
+        Using b As New Bitmap(png)
+            Assert.True(b.Width > 100)
+        End Using
+        Dim june = table.Split({nl}, StringSplitOptions.None).First(Function(l) l.StartsWith("June" & vbTab)).Split(vbTab(0))
+        Dim lines = File.ReadAllLines(scan).Where(Function(l) l.StartsWith("X5,20,")).Select(Function(l) CInt(l.Split(","c)(3)))
+        Assert.Equal(lines.Count(Function(v) v > 0 And v <= 25) & ":00", june(1))
+        Assert.Equal(lines.Count(Function(v) v > 75) & ":00", june(4))
+        Assert.True(lines.Any(Function(v) v > 0))
+        Assert.False(ANAZA_LIVE)
+    End Sub
+#End Region
+
+#Region " location "
+    <Fact>
+    Public Sub Location_picks_adds_and_deletes_places_and_sets_the_site_year_and_summer_time()
+        Dim f As Form1 = demo_site()
+        Dim loc As String = system_work_path & "\Active\arbshad_loc_uk.txt"
+        Dim picked As String = "", added As Boolean, deleted As Boolean
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   on_show(Of set_lat_long)(
+                       Sub(ll)
+                           ll.loc_lb.SelectedItem = "Belfast"
+                           picked = ll.city_tb.Text & "," & ll.latdecbox.Text & "," & ll.longdecbox.Text
+                           ll.city_tb.Text = "Testville" : ll.latdecbox.Text = "12.5"
+                           click(ll.Button4)
+                           added = File.ReadAllLines(loc).Contains("Testville,12.5,-5.933333")
+                           click(ll.sd_butt)
+                           deleted = Not File.ReadAllText(loc).Contains("Testville")
+                           ll.year_sel.Value = 2021
+                           ll.clb.SelectedIndex = 2
+                           click(ll.Button1)
+                       End Sub)
+                   call_private(f, "do_latlong_form")
+               End Sub)
+        Assert.Equal("Belfast,54.58333,-5.933333", picked)
+        Assert.True(added)
+        Assert.True(deleted)
+        Assert.Equal("Testville", placee)
+        Assert.Equal(12.5, lat_in_rad * 180 / Math.PI, 3)
+        Assert.Equal(2021S, cyeara)
+        Assert.Equal(2, CInt(def_zonee))
+        ' US summer time 2021: from Sunday 4 April to Sunday 31 October, zero-based days.
+        Assert.Equal(3, CInt(bst_start))
+        Assert.Equal(30, CInt(bst_end))
+        Assert.True(changez_database)
+    End Sub
+#End Region
+
+#Region " settings "
+    <Fact>
+    Public Sub Map_settings_set_a_layer_name_and_cad_colour_units_and_trace_hours()
+        Dim f As Form1 = demo_site()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   on_show(Of cci_selector)(Sub(c)
+                                                c.cci_tb.Text = "3"
+                                                click(c.okbut)
+                                            End Sub)
+                   on_show(Of set_col_laya)(Sub(l)
+                                                l.col_name_tb.Text = "My_shadow_line"
+                                                click(l.sck_lab)
+                                                click(l.Button1)
+                                            End Sub)
+                   on_show(Of user_mapsett)(Sub(m)
+                                                click(m.tsl_col_lab)
+                                                m.mu1m_rb.Checked = True
+                                                m.ts_st_combo.Text = "7 am" : m.ts_et_combo.Text = "6 pm"
+                                                click(m.Button1)
+                                            End Sub)
+                   click(f.ms_but)
+               End Sub)
+        Assert.Equal("My_shadow_line", Clayer_layername(1))
+        Assert.Equal(3S, Clayer_cciii(1))
+        Assert.Equal(Color.FromArgb(get_col_from_cad(3)).ToArgb().ToString(), CStr(Clayer_systcoll(1)))
+        Assert.Equal(1, CInt(map_units_factor))
+        Assert.Equal(7, CInt(trace_start_hourr))
+        Assert.Equal(18, CInt(trace_end_hour))
+    End Sub
+    ' Answers each box of type T that shows, in turn, with the next text in its text box and OK.
+    Private Shared Sub answer_boxes(Of T As Form)(box As Func(Of T, TextBox), ok As Func(Of T, Button), ParamArray texts() As String)
+        Dim q As New Queue(Of String)(texts)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.Tag Is Nothing)
+                                If f Is Nothing Then Exit Sub
+                                f.Tag = "answered"
+                                box(f).Text = q.Dequeue()
+                                click(ok(f))
+                                f.Tag = Nothing
+                                If q.Count = 0 Then tm.Stop()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    <Fact>
+    Public Sub Field_settings_set_limits_the_name_list_types_and_categories()
+        Dim f As Form1 = demo_site()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   answer_boxes(Of axon)(Function(a) a.numbox, Function(a) a.okbut, "2", "4")
+                   on_show(Of edit_combo_form)(Sub(ec)
+                                                   click(ec.Button1)
+                                                   click(ec.okbut)
+                                               End Sub)
+                   on_show(Of cci_selector)(Sub(c)
+                                                c.cci_tb.Text = "1"
+                                                click(c.okbut)
+                                            End Sub)
+                   on_show(Of field_options)(Sub(fo)
+                                                 click(fo.ec_hgt_LL) : click(fo.ec_uhgt_LL)
+                                                 click(fo.ec_can_na)
+                                                 click(fo.Button10) : click(fo.type_lab)
+                                                 click(fo.Button7) : click(fo.cat_lab) : click(fo.cci_lab)
+                                                 fo.nsg_cb.Checked = True
+                                                 click(fo.Button1)
+                                             End Sub)
+                   answer_boxes(Of edit_string_form)(Function(es) es.es_tb, Function(es) es.okbut, "Rowan", "Z", "Q")
+                   click(f.ModifyTemplateFieldsToolStripMenuItem)
+               End Sub)
+        Assert.Equal(2, CInt(fields_min_limitt(get_field_index_from_name("height"))))
+        Assert.EndsWith("Rowan~", fields_controldata1(get_field_index_from_name("name")))
+        Assert.EndsWith("Z~", fields_controldata1(get_field_index_from_name("type")))
+        Dim cat As Integer = get_field_index_from_name("category")
+        Assert.EndsWith("Q~", fields_controldata1(cat))
+        Assert.EndsWith(Color.Red.ToArgb() & "~", fields_controldata22(cat))
+        Assert.EndsWith("1~", fields_controldata33(cat))
+        Assert.EndsWith("1~", fields_controldata4(cat))
+        Assert.True(changez_field_settings)
+    End Sub
+#End Region
+
+#Region " the list's menus "
+    Private Shared Function field_of(rec As Integer, nam As String) As String
+        unpack_data_linea(data(rec))
+        Return get_raw_name_data(nam, False)
+    End Function
+
+    <Fact>
+    Public Sub Column_menu_replaces_cases_renumbers_computes_copies_enters_sorts_and_erases()
+        Dim f As Form1 = demo_site()
+        Dim col = Sub(nam As String) f.GetType().GetField("selected_grid_column", Flags).SetValue(f, get_field_index_from_name(nam))
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   col("name")
+                   on_show(Of mod_clm_findrep)(Sub(fr)
+                                                   fr.find_tb.Text = "Oak" : fr.rep_tb.Text = "Holm oak"
+                                                   click(fr.Button7)
+                                               End Sub)
+                   click(f.ModifyColumnContentsToolStripMenuItem1)
+                   click(f.ConvertToUpperCaseToolStripMenuItem)
+                   col("tag")
+                   on_show(Of mod_clm_renumber)(Sub(rn)
+                                                    rn.st_val_tb.Text = "10" : rn.inc_val_tb.Text = "5"
+                                                    click(rn.Button7)
+                                                End Sub)
+                   click(f.ToolStripMenuItem13)
+                   col("height")
+                   answer_boxes(Of edit_string_form)(Function(es) es.es_tb, Function(es) es.okbut, "2", "X")
+                   click(f.MultiplyAllValuesByNumberToolStripMenuItem1)
+                   on_show(Of mod_clm_copy)(Sub(cc)
+                                                cc.fc_cb.Text = "ultimate_height"
+                                                click(cc.Button7)
+                                            End Sub)
+                   click(f.CopyColumnToColumnToolStripMenuItem)
+                   click(f.SortToolStripMenuItem)
+                   col("category")
+                   click(f.EnterTextToColumnToolStripMenuItem)
+               End Sub)
+        ' Sorted by the doubled heights 12, 16, 22, 28: Hawthorn, Birch, Ash, Oak.
+        Assert.Equal({"12", "16", "22", "28"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "height")))
+        Assert.Equal({"12", "16", "22", "28"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "ultimate_height")))
+        Assert.Equal({"HAWTHORN", "BIRCH", "ASH", "HOLM OAK"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "name")))
+        Assert.Equal({"25", "20", "15", "10"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "tag")))
+        Assert.Equal({"X", "X", "X", "X"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "category")))
+        ui.Run(Sub() click(f.EraseColumnContentsToolStripMenuItem1))
+        Assert.Equal({"", "", "", ""}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "category")))
+        Assert.True(changez_database)
+    End Sub
+
+    <Fact>
+    Public Sub Row_menu_copies_pastes_above_the_last_row_without_losing_it_cuts_marks_and_disables()
+        Dim f As Form1 = demo_site()
+        Dim last As String = data(3)
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   current_index = 3
+                   click(f.CopyToolStripMenuItem)
+                   click(f.PasteAboveToolStripMenuItem1)
+               End Sub)
+        Assert.Equal(5, data_count)
+        Assert.Equal(last, data(4))
+        Assert.Equal("Hawthorn", field_of(3, "name"))
+        Assert.Equal("", unpack_svr_xyz)
+        ui.Run(Sub()
+                   current_index = 0
+                   click(f.CutToolStripMenuItem)
+                   current_index = 3
+                   click(f.PasteBelowToolStripMenuItem1)
+                   click(f.MarkAllToolStripMenuItem)
+                   current_index = 0
+                   click(f.DisableToolStripMenuItem)
+               End Sub)
+        Assert.Equal({"Ash", "Birch", "Hawthorn", "Hawthorn", "Oak"}, {0, 1, 2, 3, 4}.Select(Function(i) field_of(i, "name")))
+        Assert.True(Enumerable.Range(0, 5).All(Function(i) data(i).Contains("SVK#t")))
+        Assert.StartsWith("SVD#t~", data(0))
+        Assert.DoesNotContain("SVD#", data(1))
+    End Sub
+    <Fact>
+    Public Sub Notes_keep_two_lines_in_one_stored_line_and_colour_the_note_button()
+        Dim f As Form1 = demo_site()
+        notes_user_notes = "" : notes_user_dispp = False : changez_database = False
+        Dim shown As String = ""
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   on_show(Of notes)(Sub(n)
+                                         n.notes_tb.Text = "Old oak" & vbCrLf & "TPO 12"
+                                         n.notes_cb.Checked = True
+                                         click(n.Button1)
+                                     End Sub)
+                   click(f.note_but)
+                   on_show(Of notes)(Sub(n)
+                                         shown = n.notes_tb.Text
+                                         click(n.Button8)
+                                     End Sub)
+                   click(f.note_but)
+               End Sub)
+        Assert.Equal("Old oak^TPO 12", notes_user_notes)
+        Assert.True(notes_user_dispp)
+        Assert.True(changez_database)
+        Assert.Equal(Color.DarkOrange, f.note_but.ForeColor)
+        Assert.Equal("Old oak" & nl & "TPO 12", shown)
     End Sub
 
 #End Region
@@ -268,17 +569,33 @@ Public Class JobTests
         Return ui.Messages
     End Function
 
+    ' The first stored entity of a kind on a layer, as its points.
+    Private Shared Function first_ent(kode As Integer, lay As Integer) As Integer
+        Return lipodixx(Enumerable.Range(0, lipoo_total).First(Function(i) lipkode(i) = kode And liplayy(i) = lay))
+    End Function
+
     <Fact>
-    Public Sub Dxf_import_reads_every_entity_kind_and_saves_an_axm_map()
+    Public Sub Dxf_import_reads_every_entity_kind_and_explodes_blocks_onto_the_insert_layer()
         Dim p As String = temp_file(".dxf")
         write_full_dxf(p)
         Dim f As New dxf_form()
         Assert.True(CBool(call_private(f, "load_dxf_filee", p)))
-        Dim kinds = String.Join(",", Enumerable.Range(0, lipoo_total).Select(Function(i) lipkode(i)).OrderBy(Function(k) k))
-        Dim texts = String.Join("|", lipod_texti.Take(lipoo_text_total).OrderBy(Function(s) s))
-        File.WriteAllText("/tmp/H8/out.txt", kinds & " / " & texts & " / " & String.Join(",", nlayers.Take(total_nlayers)) & " / " & f.abox_tb.Text)
-        Assert.True(False)
+        ' Lines: LINE, LEADER, the block's LINE and the 3DFACE's four edges; a SOLID is two
+        ' triangles; POLYLINE, LWPOLYLINE and ELLIPSE are polylines.
+        Assert.Equal("10,10,20,20,20,20,20,20,20,29,29,29,30,33,33,44,63,63,63,77",
+                     String.Join(",", Enumerable.Range(0, lipoo_total).Select(Function(i) lipkode(i)).OrderBy(Function(k) k)))
+        Assert.Equal({"Oak 12", "T7", "Two" & nl & "lines"}, lipod_texti.Take(lipoo_text_total).OrderBy(Function(t) t))
+        Assert.Equal({"WALLS", "NOTES"}, nlayers.Take(total_nlayers))
+        ' The block's circle lands at the insert point on the insert's layer, y turned downward.
+        Dim c As Integer = first_ent(10, 1)
+        Assert.Equal({1.5, 50, -50}, {lipod_xy_stak(0, c), lipod_xy_stak(0, c + 1), lipod_xy_stak(1, c + 1)})
+        Dim el As Integer = Enumerable.Range(0, lipoo_total).Where(Function(i) lipkode(i) = 29).Select(Function(i) lipodixx(i)).Max()
+        Assert.True(lipod_xy_stak(0, el) > 30)
+        Assert.Equal({30.0, -25.0}, {lipod_xy_stak(0, el + 1), lipod_xy_stak(1, el + 1)})
+        Assert.Equal(51.5, dxf_map_x2 - dxf_map_x1, 6)
+        Assert.Equal(1, CInt(map_units_factor))
     End Sub
+
     <Fact>
     Public Sub Map_form_opens_a_dxf_saves_unloads_and_reopens_the_system_map_and_edits_it()
         Dim p As String = temp_file(".dxf")
@@ -299,7 +616,7 @@ Public Class JobTests
                 click(d.Button5)
                 rep.Add(map_dxf_statas & "/" & lipoo_total & "/" & lipoo_text_total & "/" & d.laya_cb.Items.Count)
                 ' zoom and pan
-                Dim z As Integer = pzoom_ratee
+                Dim z As Double = pzoom_ratee
                 click(d.Button20)
                 rep.Add(CStr(pzoom_ratee < z))
                 Dim vx As Double = pview_x
@@ -319,12 +636,15 @@ Public Class JobTests
                 Dim x0 As Integer = CInt(screen_width_halff + (-1 - pview_x) / pzoom_ratee), y0 As Integer = CInt(screen_height_halff + (1 - pview_y) / pzoom_ratee)
                 Dim x1 As Integer = CInt(screen_width_halff + (22 - pview_x) / pzoom_ratee), y1 As Integer = CInt(screen_height_halff + (-22 - pview_y) / pzoom_ratee)
                 mouse(d.spb, "Down", x0, y0) : mouse(d.spb, "Move", x1, y1) : mouse(d.spb, "Up", x1, y1)
-                rep.Add(d.erase_is_but.Enabled & "/" & String.Join(",", {"boun_box_x1", "boun_box_y1", "boun_box_x2", "boun_box_y2"}.Select(Function(b) fld(d, b))))
+                rep.Add(CStr(d.erase_is_but.Enabled))
                 click(d.erase_is_but)
                 rep.Add(CStr(lipoo_total < n))
             End Sub)
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, rep) & nl & String.Join(nl, msgs) & nl & changez_map)
-        Assert.True(False)
+        Assert.Equal({"20/3/True", "True/True", "False/0", "True/20/3/2", "True", "True", "True", "0/0", "True", "True"}, rep)
+        Assert.StartsWith("AXdmp_901_Z012", File.ReadAllText(axm))
+        ' Leaving the form with the erased map unsaved tells the main window of the change.
+        Assert.Contains(msgs, Function(m) m.Contains("changes to the System Map"))
+        Assert.True(changez_map)
     End Sub
     ' A shape file set (.shp, .shx, .dbf) of the given type: polylines or polygons given as x,y
     ' lists, or points.
@@ -388,8 +708,8 @@ Public Class JobTests
                           click(d.ctxm_msf)
                           rep.Add(lipoo_total & "/" & String.Join(",", nlayers.Take(total_nlayers)) & "/" & Enumerable.Range(0, lipoo_total).Count(Function(k) lipkode(k) = 30 And liplayy(k) = 1))
                       End Sub)
-        File.WriteAllText("/tmp/H8/out.txt", String.Join(nl, rep))
-        Assert.True(False)
+        Assert.Equal("5/1/True/1000,1060,-1030,-1000", rep(0))
+        Assert.Equal("7/" & Path.GetFileNameWithoutExtension(plots) & ",Wells_" & Path.GetFileNameWithoutExtension(wells).Substring(6) & "/2", rep(1))
     End Sub
 #End Region
 
