@@ -20,6 +20,7 @@ Public Class AviTests
         Directory.CreateDirectory(Path.Combine(wp, "Active", "Animation"))
         system_work_path = wp
         anim_autoFNm = True
+        data_count = 0                      ' an empty site, whatever the tests before it left
         For k As Integer = 0 To 11          ' as the main window's start fills them
             months(k) = MonthName(k + 1) : months_dc(k) = 30
         Next

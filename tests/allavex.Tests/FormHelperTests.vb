@@ -342,9 +342,9 @@ Public Class FormHelperTests
         Dim d As New dxf_form()
         map_dxf_statas = True
         lipoo_total = 3
-        ReDim lipkode(3) : lipkode(0) = 20 : lipkode(1) = 10 : lipkode(2) = 20
+        chk_array("lipodk", 3, -1, True) : lipkode(0) = 20 : lipkode(1) = 10 : lipkode(2) = 20
         total_nlayers = 2
-        ReDim nlayers_stata(2) : nlayers_stata(0) = True : nlayers_stata(1) = False
+        chk_array("dxf_layers", 2, -1, True) : nlayers_stata(0) = True : nlayers_stata(1) = False
         lipod_xy_stak_totall = 5 : lipoo_text_total = 0
         dxf_map_x1 = 0 : dxf_map_x2 = 12.25 : dxf_map_y1 = -3 : dxf_map_y2 = 1
         Dim st As String = d.get_map_stats()
@@ -357,7 +357,7 @@ Public Class FormHelperTests
 
         map_dxf_statas = False
         Assert.Equal("No Map Loaded.", d.get_map_stats())
-        lipoo_total = 0
+        lipoo_total = 0 : total_nlayers = 0 : current_nlayers = -1
     End Sub
 
     <Fact>

@@ -47,6 +47,7 @@ Public Class JobTests
         work_space()
         Dim f As Form1 = main_form()
         ' What the main window's Load sets before its setup.
+        install_date = f.kate_to_str(DateTime.Now)
         LOCKBIT_make_lookup_table()
         set_system_opa_defaults() : set_ana_default_kolars_and_range() : set_system_col_defaults()
         set_layer_name_defaults() : set_layer_col_defaults()
@@ -55,6 +56,7 @@ Public Class JobTests
             months_dc(m) = CByte(DateTime.DaysInMonth(2019, m + 1))
         Next
         f.setITup()
+        changez_database = False            ' a new start has nothing unsaved
         f.process_io_screen(30)
         Assert.Equal(4, data_count)
         Return f
@@ -77,7 +79,8 @@ Public Class JobTests
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", system_work_path)
     End Sub
 
-    ' Runs a dialog of the program as its caller opens it, with job on it once it shows.
+    ' Runs a dialog of the program as its caller opens it, on the thread that make runs on, with
+    ' job on it once it shows.
     Private Shared Function with_dialog(Of T As Form)(make As Func(Of T), job As Action(Of T), Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
         Dim ui As New UiDriver With {.Answer = Function(m) answer}
         ui.OnForm = Function(f)
@@ -93,8 +96,10 @@ Public Class JobTests
 #Region " CAD export "
     <Fact>
     Public Sub Cad_export_builds_the_script_and_a_dxf_that_the_map_form_reads()
-        demo_site()
-        Dim msgs = with_dialog(Function() New cad_export(),
+        Dim msgs = with_dialog(Function()
+                                   demo_site()
+                                   Return New cad_export()
+                               End Function,
                                Sub(c)
                                    click(c.Button10) : click(c.bs_but)
                                    click(c.Button2) : click(c.Button11)
@@ -115,7 +120,6 @@ Public Class JobTests
 #Region " imports "
     <Fact>
     Public Sub AxciScape_import_renames_the_chosen_columns_and_sets_the_upper_crown()
-        demo_site()
         Dim p As String = temp_file(".axd")
         File.WriteAllLines(p, {"AXdbt_901_01", "res", "res", "",
             "A80", "BTree", "Ctname", "D101", "~",
@@ -124,8 +128,12 @@ Public Class JobTests
             "", ":database data", "2-1", "gPlace that stays", "--------------",
             "#SVX#1000x2000y0z~tname#Oak~hgt#12~note#old~",
             "#SVX#3000x2000y0z~tname#Ash~hgt#9~"})
-        Dim kept As String = placee
-        Dim msgs = with_dialog(Function() New import_axciscape With {.axciscape_filename = p},
+        Dim kept As String = ""
+        Dim msgs = with_dialog(Function()
+                                   demo_site()
+                                   kept = placee
+                                   Return New import_axciscape With {.axciscape_filename = p}
+                               End Function,
                                Sub(ia)
                                    ia.ia_name_cb.Text = "tname"
                                    ia.ia_hgt_cb.Text = "hgt"
@@ -172,11 +180,12 @@ Public Class JobTests
 
     <Fact>
     Public Sub ArborCAD_import_replaces_the_trees_with_the_survey_at_85_percent_upper_crown()
-        Dim f As Form1 = demo_site()
+        Dim f As Form1 = Nothing
         Dim p As String = temp_file(".axc")
         File.WriteAllLines(p, {"Tag,Name,Height,North_Canopy,X,Y", "7,Beech,15,4,12.5,3", "8,Yew,6,2,20,4"})
         Dim ui As New UiDriver()
         ui.Run(Sub()
+                   f = demo_site()
                    answer_files(f.ofd, p)
                    call_private(f, "load_arbfilea")
                End Sub)
@@ -191,11 +200,11 @@ Public Class JobTests
 
 #End Region
 
-    ' Runs job on the first form of type T that shows, from within its own modal loop.
+    ' Runs job on the first form of type T of this thread that shows, from within its own modal loop.
     Private Shared Sub on_show(Of T As Form)(job As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso Not x.InvokeRequired)
                                 If f Is Nothing Then Exit Sub
                                 tm.Stop()
                                 job(f)
@@ -208,35 +217,44 @@ Public Class JobTests
     Public Sub Analyzer_scan_writes_its_file_draws_the_chart_and_exports_image_and_21st_table()
         Dim png As String = temp_file(".bmp")
         Dim table As String = "", title As String = "", scan As String = ""
-        Dim f As Form1 = demo_site()
+        ' From the program's start, in a work space holding the demonstration file, which the
+        ' start dialog loads.
+        work_space()
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
-        ui.Run(
-            Sub()
-                click(f.Button44)
-                Assert.True(ANAZA.Visible)
-                on_show(Of new_scan)(Sub(ns)
-                                         ns.scan_name_tb.Text = "h8"
-                                         ns.sr_60_rb.Checked = True
-                                         ns.targ_clb.SetItemChecked(0, True)
-                                         click(ns.ss_but)
-                                     End Sub)
-                click(ANAZA.scan_but)
-                scan = Path.Combine(current_dump_folder_pathh, "h8_Garden.ssf")
-                on_show(Of scan_setts)(Sub(ss)
-                                           ss.ana_tit_tb.Text = "Garden shade"
-                                           click(ss.ss_but)
-                                       End Sub)
-                click(ANAZA.setts_but)
-                title = shadow.ana_grid_title1
-                answer_files(ANAZA.sfd, png)
-                click(ANAZA.ToolStripMenuItem14)
-                click(ANAZA.ExportOverlapFor21stMonthToClipboardToolStripMenuItem)
-                table = Clipboard.GetText()
-                ANAZA.Close()
-                ' Closing shows the main window again; both go with this test's thread.
-                f.Dispose()
-                ANAZA.Dispose()
-            End Sub)
+        ui.OnForm = Function(w)
+                        ' The start dialog opens over the main window as it loads.
+                        Dim io = Application.OpenForms.OfType(Of start_io)().FirstOrDefault(Function(g) g.Visible AndAlso Not g.InvokeRequired)
+                        If io IsNot Nothing Then click(io.Button2) : Return False
+                        If TypeOf w IsNot Form1 OrElse data_count = 0 Then Return False
+                        Dim f = CType(w, Form1)
+                        click(f.Button44)
+                        Assert.True(ANAZA.Visible)
+                        on_show(Of new_scan)(Sub(ns)
+                                                 ns.scan_name_tb.Text = "h8"
+                                                 ns.sr_60_rb.Checked = True
+                                                 ns.targ_clb.SetItemChecked(0, True)
+                                                 click(ns.ss_but)
+                                             End Sub)
+                        click(ANAZA.scan_but)
+                        scan = Path.Combine(current_dump_folder_pathh, "h8_Garden.ssf")
+                        on_show(Of scan_setts)(Sub(ss)
+                                                   ss.ana_tit_tb.Text = "Garden shade"
+                                                   click(ss.ss_but)
+                                               End Sub)
+                        click(ANAZA.setts_but)
+                        title = shadow.ana_grid_title1
+                        answer_files(ANAZA.sfd, png)
+                        click(ANAZA.ToolStripMenuItem14)
+                        click(ANAZA.ExportOverlapFor21stMonthToClipboardToolStripMenuItem)
+                        table = Clipboard.GetText()
+                        ' Closing shows the main window again.
+                        ANAZA.Close()
+                        Assert.True(f.Visible)
+                        f.Close()
+                        ANAZA.Dispose()
+                        Return True
+                    End Function
+        ui.RunEntryPoint(GetType(Form1).Assembly, 120)
         ANAZA = New ana_form()
         Assert.True(File.Exists(scan))
         Assert.Equal("Garden shade", title)
@@ -255,11 +273,13 @@ Public Class JobTests
 #Region " location "
     <Fact>
     Public Sub Location_picks_adds_and_deletes_places_and_sets_the_site_year_and_summer_time()
-        Dim f As Form1 = demo_site()
-        Dim loc As String = system_work_path & "\Active\arbshad_loc_uk.txt"
+        Dim f As Form1 = Nothing
+        Dim loc As String = ""
         Dim picked As String = "", added As Boolean, deleted As Boolean
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
+                   loc = system_work_path & "\Active\arbshad_loc_uk.txt"
                    on_show(Of set_lat_long)(
                        Sub(ll)
                            ll.loc_lb.SelectedItem = "Belfast"
@@ -292,9 +312,10 @@ Public Class JobTests
 #Region " settings "
     <Fact>
     Public Sub Map_settings_set_a_layer_name_and_cad_colour_units_and_trace_hours()
-        Dim f As Form1 = demo_site()
+        Dim f As Form1 = Nothing
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
                    on_show(Of cci_selector)(Sub(c)
                                                 c.cci_tb.Text = "3"
                                                 click(c.okbut)
@@ -319,12 +340,12 @@ Public Class JobTests
         Assert.Equal(7, CInt(trace_start_hourr))
         Assert.Equal(18, CInt(trace_end_hour))
     End Sub
-    ' Answers each box of type T that shows, in turn, with the next text in its text box and OK.
+    ' Answers each box of type T of this thread that shows, in turn, with the next text in its text box and OK.
     Private Shared Sub answer_boxes(Of T As Form)(box As Func(Of T, TextBox), ok As Func(Of T, Button), ParamArray texts() As String)
         Dim q As New Queue(Of String)(texts)
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.Tag Is Nothing)
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.Tag Is Nothing AndAlso Not x.InvokeRequired)
                                 If f Is Nothing Then Exit Sub
                                 f.Tag = "answered"
                                 box(f).Text = q.Dequeue()
@@ -337,9 +358,10 @@ Public Class JobTests
 
     <Fact>
     Public Sub Field_settings_set_limits_the_name_list_types_and_categories()
-        Dim f As Form1 = demo_site()
+        Dim f As Form1 = Nothing
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
                    answer_boxes(Of axon)(Function(a) a.numbox, Function(a) a.okbut, "2", "4")
                    on_show(Of edit_combo_form)(Sub(ec)
                                                    click(ec.Button1)
@@ -380,10 +402,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub Column_menu_replaces_cases_renumbers_computes_copies_enters_sorts_and_erases()
-        Dim f As Form1 = demo_site()
+        Dim f As Form1 = Nothing, entered As String() = Nothing
         Dim col = Sub(nam As String) f.GetType().GetField("selected_grid_column", Flags).SetValue(f, get_field_index_from_name(nam))
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
                    col("name")
                    on_show(Of mod_clm_findrep)(Sub(fr)
                                                    fr.find_tb.Text = "Oak" : fr.rep_tb.Text = "Holm oak"
@@ -408,33 +431,31 @@ Public Class JobTests
                    click(f.SortToolStripMenuItem)
                    col("category")
                    click(f.EnterTextToColumnToolStripMenuItem)
+                   entered = {0, 1, 2, 3}.Select(Function(i) field_of(i, "category")).ToArray()
+                   click(f.EraseColumnContentsToolStripMenuItem1)
                End Sub)
         ' Sorted by the doubled heights 12, 16, 22, 28: Hawthorn, Birch, Ash, Oak.
         Assert.Equal({"12", "16", "22", "28"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "height")))
         Assert.Equal({"12", "16", "22", "28"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "ultimate_height")))
         Assert.Equal({"HAWTHORN", "BIRCH", "ASH", "HOLM OAK"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "name")))
         Assert.Equal({"25", "20", "15", "10"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "tag")))
-        Assert.Equal({"X", "X", "X", "X"}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "category")))
-        ui.Run(Sub() click(f.EraseColumnContentsToolStripMenuItem1))
+        Assert.Equal({"X", "X", "X", "X"}, entered)
         Assert.Equal({"", "", "", ""}, {0, 1, 2, 3}.Select(Function(i) field_of(i, "category")))
         Assert.True(changez_database)
     End Sub
 
     <Fact>
     Public Sub Row_menu_copies_pastes_above_the_last_row_without_losing_it_cuts_marks_and_disables()
-        Dim f As Form1 = demo_site()
-        Dim last As String = data(3)
+        Dim f As Form1 = Nothing
+        Dim last As String = "", pasted As String = ""
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
+                   last = data(3)
                    current_index = 3
                    click(f.CopyToolStripMenuItem)
                    click(f.PasteAboveToolStripMenuItem1)
-               End Sub)
-        Assert.Equal(5, data_count)
-        Assert.Equal(last, data(4))
-        Assert.Equal("Hawthorn", field_of(3, "name"))
-        Assert.Equal("", unpack_svr_xyz)
-        ui.Run(Sub()
+                   pasted = data_count & "|" & (data(4) = last) & "|" & field_of(3, "name") & "|" & unpack_svr_xyz
                    current_index = 0
                    click(f.CutToolStripMenuItem)
                    current_index = 3
@@ -443,6 +464,7 @@ Public Class JobTests
                    current_index = 0
                    click(f.DisableToolStripMenuItem)
                End Sub)
+        Assert.Equal("5|True|Hawthorn|", pasted)
         Assert.Equal({"Ash", "Birch", "Hawthorn", "Hawthorn", "Oak"}, {0, 1, 2, 3, 4}.Select(Function(i) field_of(i, "name")))
         Assert.True(Enumerable.Range(0, 5).All(Function(i) data(i).Contains("SVK#t")))
         Assert.StartsWith("SVD#t~", data(0))
@@ -450,11 +472,12 @@ Public Class JobTests
     End Sub
     <Fact>
     Public Sub Notes_keep_two_lines_in_one_stored_line_and_colour_the_note_button()
-        Dim f As Form1 = demo_site()
+        Dim f As Form1 = Nothing
         notes_user_notes = "" : notes_user_dispp = False : changez_database = False
         Dim shown As String = ""
         Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
         ui.Run(Sub()
+                   f = demo_site()
                    on_show(Of notes)(Sub(n)
                                          n.notes_tb.Text = "Old oak" & vbCrLf & "TPO 12"
                                          n.notes_cb.Checked = True
