@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports allavex
 Imports Xunit
 
-' The jobs of issue 11 that H8 looked after: the map form, the imports, CAD export, the
+' The jobs of issue 11: the map form, the imports, CAD export, the
 ' analyzer, the location and settings dialogs and the list's menus, each run through the
 ' program's own handlers on files made here. Module state is shared, so each test sets what it reads.
 Public Class JobTests
