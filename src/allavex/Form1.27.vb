@@ -215,6 +215,9 @@ Partial Public Class Form1
         fields_controldata22(k) = Color.Green.ToArgb & "~" & Color.Blue.ToArgb & "~" & Color.Gray.ToArgb & "~" & Color.Red.ToArgb & "~"
         fields_controldata33(k) = "3~5~8~1~"
         fields_controldata4(k) = "0~0~0~0~"
+        ' The lowest limits that Field Settings accepts for the heights.
+        fields_min_limitt(get_field_index_from_name(name_hgt)) = 1
+        fields_min_limitt(get_field_index_from_name(name_uhgt)) = 4
     End Sub
 
 #End Region
@@ -243,10 +246,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Compares the records now held, written as save_dbase_raww writes them after its
-    ''' "--------------" line, with that part of the demonstration file; blank lines are ignored.
+    ''' "--------------" line, with that part of the demonstration file shipped beside the
+    ''' program, not the work folder's copy, which the user can overwrite; blank lines are ignored.
     ''' </summary>
     Friend Function demo_file_is_loaded() As Boolean
-        Dim demf As String = system_work_path & "\Demo_Files\ArbShad_Demo_Database.asd"
+        Dim demf As String = Application.StartupPath & "\RSCFILES\ArbShad_Demo_Database.asd"
         If Not File.Exists(demf) Then Return False
         Dim hold_sw As StreamWriter = sw
         Dim ms As New MemoryStream

@@ -195,9 +195,11 @@ Partial Public Class Form1
         unpack_data_count = 0
 
         temp_dxf_map_path = ""
-        areas_current = -1 : areas_vertice_current = -1 : areas_countt = 0
-        pt_current = -1 : pt_count = 0
-        houses_current = -1 : houses_vertice_current = -1 : houses_count = 0
+        If Not merge_database Then
+            areas_current = -1 : areas_vertice_current = -1 : areas_countt = 0
+            pt_current = -1 : pt_count = 0
+            houses_current = -1 : houses_vertice_current = -1 : houses_count = 0
+        End If
 
         ' The image values are reset so that only entries in this file can set them.
         load_map_bitmap_statuss = False : load_map_bitmap_path = "" : load_map_bitmap_x = 0 : load_map_bitmap_y = 0

@@ -74,7 +74,7 @@ Public Class animator
         ' which the check below rejects.
         Dim ts_st_time_mins As Integer = Val(ts_st_combo.Text) ' LT times
         Dim ts_et_time_mins As Integer = Val(ts_et_combo.Text)
-        Dim iv_et_time_mins As Integer = Val(iv_et_combo.Text)
+        Dim iv_et_time_mins As Single = Val(iv_et_combo.Text)
         Dim fr_et_num As Integer = Val(fr_et_combo.Text)
 
         If (iv_et_time_mins = 0) _

@@ -166,6 +166,8 @@ len0:
                 Exit Sub
             End If
         End If
+        ' Only the records this import adds are remapped; a merge keeps the existing ones as they are.
+        Dim first_new As Integer = If(add_edb_cb.Checked, data_count, 0)
         If Not Form1.load_true_database(True, False, axciscape_filename, False, add_edb_cb.Checked, True) Then Me.Close()
         If data_count <= 0 Then Me.Close()
         Dim gaa As Integer, gac As Boolean
@@ -173,7 +175,7 @@ len0:
         ' Blanks the name of every column that no combo maps, so only the chosen columns can be
         ' renamed below. For example, if only HT and NAME are chosen, a column called NOTE gets ""
         ' as its name.
-        For gaa = 0 To data_count - 1
+        For gaa = first_new To data_count - 1
             unpack_data_linea(data(gaa))
             If unpack_data_count <> 0 Then
                 For gab = 0 To unpack_data_count - 1
@@ -184,15 +186,15 @@ len0:
         Next
         ' This must run before the XYZ data is cleared. Once unpack_svr_mtypa is 0, every row
         ' would pass the line test.
-        If ig_xyz_line_cb.Checked Then remove_rows_with_lines()
+        If ig_xyz_line_cb.Checked Then remove_rows_with_lines(first_new)
         If ig_xyz_cb.Checked Then
-            For gaa = 0 To data_count - 1
+            For gaa = first_new To data_count - 1
                 unpack_data_linea(data(gaa))
                 unpack_svr_mtypa = 0 : unpack_svr_xyz = ""
                 data(gaa) = repack_data_line()
             Next
         End If
-        For gaa = 0 To data_count - 1
+        For gaa = first_new To data_count - 1
             gac = False
             unpack_data_linea(data(gaa))
             If unpack_data_count <> 0 Then
@@ -283,11 +285,11 @@ len1:
     ''' Keeps rows whose fields_svr_mtypa is below 2 and compacts them to the front of data.
     ''' data_count shrinks to the number of rows kept.
     ''' </summary>
-    Private Sub remove_rows_with_lines()
+    Private Sub remove_rows_with_lines(first_new As Integer)
         Dim gha As Integer
         Dim gbe As Integer
-        gha = 0
-        For gbe = 0 To data_count - 1
+        gha = first_new
+        For gbe = first_new To data_count - 1
             update_fields_userdata(gbe, 0, False)
             If fields_svr_mtypa < 2 Then data(gha) = repack_data_line() : gha += 1
         Next

@@ -128,7 +128,7 @@ Public Class import_form
             Next
             If xc >= 0 And yc >= 0 And xc < pz.Length And yc < pz.Length Then
                 unpack_svr_mtypa = 0
-                unpack_svr_xyz = Val(pz(xc)) & "x" & Val(pz(yc)) & "y" & If(zc >= 0 And zc < pz.Length, Val(pz(zc)), 0) & "z"
+                unpack_svr_xyz = Val(pz(xc)) * map_units_factor & "x" & Val(pz(yc)) * map_units_factor & "y" & If(zc >= 0 And zc < pz.Length, Val(pz(zc)), 0) * map_units_factor & "z"
             End If
             chk_array("data", 5, 1, False)
             data(data_count) = repack_data_line()

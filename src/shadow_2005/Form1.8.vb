@@ -153,7 +153,6 @@ Partial Friend Class Form1
         m_gra.DrawPolygon(Pens.Blue, com)
 lex_fime:
         pb_main.Refresh()
-        MsgBox("2")
     End Sub
 #End Region
 #Region "Get Shadow / Daninka Size"

@@ -31,15 +31,15 @@ Public Class AviTests
                   an.Show()
                   an.ts_st_combo.SelectedIndex = 7    ' 10 am
                   an.ts_et_combo.SelectedIndex = 1    ' 2 pm
-                  an.iv_et_combo.SelectedIndex = 8    ' 15 minutes
+                  an.iv_et_combo.SelectedIndex = 1    ' 0.5 minute
                   an.Button1.PerformClick()
               End Sub)
-        Assert.Equal("17", an.pro_tt_lab.Text)
+        Assert.Equal("481", an.pro_tt_lab.Text)
         Assert.Equal("ArbShad_21st_June.avi", Path.GetFileName(avi_LAST_filename))
         Dim d As Byte() = File.ReadAllBytes(Path.Combine(wp, "Active", "Animation", "ArbShad_21st_June.avi"))
         Assert.Equal("RIFF", tag(d, 0))
         Assert.Equal(d.Length - 8, i32(d, 4))
-        Assert.Equal(17, i32(d, 48))
+        Assert.Equal(481, i32(d, 48))
         Assert.Equal(m_bit.Width, i32(d, 64))
         Assert.Equal(m_bit.Height, i32(d, 68))
         Directory.Delete(wp, True)

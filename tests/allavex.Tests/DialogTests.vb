@@ -114,7 +114,8 @@ Public Class DialogTests
         tree_fields()
         set_data("name#old~")
         Dim csv As String = Path.Combine(wp, "trees.csv")
-        File.WriteAllLines(csv, {"Name,Height,East,North", "Oak,12,5,7", "Ash,9,1.5,2"})
+        File.WriteAllLines(csv, {"Name,Height,East,North", "Oak,12,5,7", "Ash,9,1.5,-2"})
+        map_units_factor = 1000             ' map units of a new database, 1000 to the metre
         Dim impf As New import_form()
         impf.Show()
         impf.import_path = csv
@@ -129,7 +130,7 @@ Public Class DialogTests
         Assert.Equal("Ash", fields_userdata(get_field_index_from_name(name_name)))
         Assert.Equal("9", fields_userdata(get_field_index_from_name(name_hgt)))
         Assert.Equal("", fields_userdata(get_field_index_from_name(name_e)))
-        Assert.Equal("1.5x2y0z", fields_svr_xyz)
+        Assert.Equal("1500x-2000y0z", fields_svr_xyz)
         Assert.True(File.Exists(wp & "\Active\text_import_filters.axr"))
     End Sub
 

@@ -3,9 +3,9 @@ Imports System.Reflection
 Imports allavex
 Imports Xunit
 
-' The jobs of issue 11: the map form, the imports, CAD export, the
-' analyzer, the location and settings dialogs and the list's menus, each run through the
-' program's own handlers on files made here. Module state is shared, so each test sets what it reads.
+' The jobs of the map form, the imports, CAD export, the analyzer, the location and settings
+' dialogs and the list's menus, each run through the program's own handlers on files made here.
+' Module state is shared, so each test sets what it reads.
 Public Class JobTests
     Implements IDisposable
 
@@ -63,6 +63,7 @@ Public Class JobTests
     End Function
 
     Private Shared Sub work_space()
+        beside_host()
         system_work_path = Path.Combine(Path.GetTempPath(), "h8_" & Guid.NewGuid().ToString("N"))
         current_dump_folder_pathh = system_work_path & "\Active\Scans"
         For Each d In {"Demo_Files", "System", "Active", "Active\Scans", "CAD_Export"}
@@ -118,8 +119,8 @@ Public Class JobTests
 #End Region
 
 #Region " imports "
-    <Fact>
-    Public Sub AxciScape_import_renames_the_chosen_columns_and_sets_the_upper_crown()
+    ' An AxciScape file of two trees whose name, height and note columns have names of its own.
+    Private Shared Function axd_file() As String
         Dim p As String = temp_file(".axd")
         File.WriteAllLines(p, {"AXdbt_901_01", "res", "res", "",
             "A80", "BTree", "Ctname", "D101", "~",
@@ -128,6 +129,12 @@ Public Class JobTests
             "", ":database data", "2-1", "gPlace that stays", "--------------",
             "#SVX#1000x2000y0z~tname#Oak~hgt#12~note#old~",
             "#SVX#3000x2000y0z~tname#Ash~hgt#9~"})
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub AxciScape_import_renames_the_chosen_columns_and_sets_the_upper_crown()
+        Dim p As String = axd_file()
         Dim kept As String = ""
         Dim msgs = with_dialog(Function()
                                    demo_site()
@@ -148,6 +155,30 @@ Public Class JobTests
         Assert.Equal("1000x2000y0z", unpack_svr_xyz)
         Assert.Equal(kept, placee)
         Assert.Contains("AQ7viAtname,Chgt,", File.ReadAllText(system_work_path & "\System\axci_import_filters.asr"))
+    End Sub
+
+    <Fact>
+    Public Sub AxciScape_import_added_to_the_database_keeps_its_records_area_point_and_structure()
+        Dim p As String = axd_file()
+        Dim held() As String = Nothing
+        with_dialog(Function()
+                        demo_site()
+                        held = data.Take(data_count).ToArray()
+                        Return New import_axciscape With {.axciscape_filename = p}
+                    End Function,
+                    Sub(ia)
+                        ia.ia_name_cb.Text = "tname"
+                        ia.ia_hgt_cb.Text = "hgt"
+                        ia.add_edb_cb.Checked = True
+                        click(ia.Button1)
+                    End Sub)
+        Assert.Equal(6, data_count)
+        Assert.Equal(held, data.Take(4).ToArray())
+        Assert.Equal("1,1,1", areas_countt & "," & pt_count & "," & houses_count)
+        unpack_data_linea(data(4))
+        Assert.Equal("Oak", get_raw_name_data("name", False))
+        Assert.Equal("12", get_raw_name_data("height", False))
+        Assert.Equal("80", get_raw_name_data("uc_percent", False))
     End Sub
     ' The pair of old AllaVexow files shipped with the older program's sources.
     Private Shared Function old_demo(<Runtime.CompilerServices.CallerFilePath> Optional here As String = "") As String
@@ -391,6 +422,23 @@ Public Class JobTests
         Assert.EndsWith("1~", fields_controldata33(cat))
         Assert.EndsWith("1~", fields_controldata4(cat))
         Assert.True(changez_field_settings)
+    End Sub
+
+    <Fact>
+    Public Sub Field_settings_close_with_OK_on_the_demonstration_file_as_shipped()
+        Dim still_open As Boolean = True
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.OK}
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   on_show(Of field_options)(Sub(fo)
+                                                 click(fo.Button1)
+                                                 still_open = fo.Visible
+                                                 If still_open Then fo.Close()
+                                             End Sub)
+                   click(f.ModifyTemplateFieldsToolStripMenuItem)
+               End Sub)
+        Assert.False(still_open)
+        Assert.DoesNotContain(ui.Messages, Function(m) m.Contains("Correct Errors"))
     End Sub
 #End Region
 

@@ -23,6 +23,7 @@ Public Class StartupTests
     ''' new settings folder.
     ''' </summary>
     Private Shared Sub fresh_process()
+        beside_host()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", new_dir())
         system_work_path = "" : ignore_dsp_map_edit_list = True : kate_unlokk = False : kate_unlokk_p2 = True
         changez_database = False : changez_field_settings = False : data_count = 0
@@ -84,15 +85,6 @@ Public Class StartupTests
                                 ' The folder box: the user picks parent.
                                 Dim fbd As Object = g.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g)
                                 fbd.GetType().GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(fbd, parent)
-                                ' The test host is not the program's folder, so its SYSFILES and RSCFILES
-                                ' are put where the start copies them.
-                                For Each fold In {"SYSFILES|System", "RSCFILES|Demo_Files"}
-                                    Dim sd As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), fold.Split("|"c)(0))
-                                    Directory.CreateDirectory(ws & "\" & fold.Split("|"c)(1))
-                                    For Each fp In Directory.GetFiles(sd)
-                                        File.Copy(fp, ws & "\" & fold.Split("|"c)(1) & "\" & Path.GetFileName(fp))
-                                    Next
-                                Next
                                 g.DialogResult = DialogResult.OK
                             ElseIf TypeOf g Is start_io Then
                                 demo_asked = True
@@ -232,7 +224,7 @@ Public Class StartupTests
     Public Sub Demo_jobs_run_only_on_the_unchanged_demonstration_file()
         fresh_process()
         Dim f As New Form1()
-        load_demo(f)
+        Dim demf As String = load_demo(f)
         kate_unlokk = False
         Assert.True(check_demo_constraints())
         Dim ok As Boolean = True
@@ -243,6 +235,12 @@ Public Class StartupTests
         ' Another database, loaded unchanged, is refused too.
         changez_database = False
         houses_heightt(0) = 9
+        ok = True
+        run_answering(Sub() ok = check_demo_constraints(), DialogResult.OK)
+        Assert.False(ok)
+        ' So is the work folder's copy of the demonstration file, overwritten with other records.
+        File.WriteAllText(demf, File.ReadAllText(demf).Replace("height#14~", "height#15~"))
+        Assert.True(CBool(call_private(f, "load_databasexx", 8S, demf)))
         ok = True
         run_answering(Sub() ok = check_demo_constraints(), DialogResult.OK)
         Assert.False(ok)

@@ -55,7 +55,7 @@ BUlt Height
 Cultimate_height
 D106
 E0
-F0
+F4
 G0
 I
 J
@@ -79,7 +79,7 @@ BHeight
 Cheight
 D106
 E0
-F0
+F1
 G0
 I
 J

@@ -1,0 +1,20 @@
+Imports System.IO
+Imports allavex
+
+''' <summary>
+''' The program reads its shipped SYSFILES and RSCFILES beside the running exe
+''' (Application.StartupPath), which in a test run is the test host's folder: they are put there
+''' as an install puts them beside allavex.exe.
+''' </summary>
+Friend Module Installed
+    Friend Sub beside_host()
+        For Each fold In {"SYSFILES", "RSCFILES"}
+            Dim sd As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), fold)
+            Dim dd As String = Path.Combine(Application.StartupPath, fold)
+            Directory.CreateDirectory(dd)
+            For Each fp In Directory.GetFiles(sd)
+                File.Copy(fp, Path.Combine(dd, Path.GetFileName(fp)), True)
+            Next
+        Next
+    End Sub
+End Module
