@@ -37,11 +37,6 @@ Public Class JobTests
         Return Path.Combine(Path.GetTempPath(), "h8_" & Guid.NewGuid().ToString("N") & ext)
     End Function
 
-    ' The support files shipped next to the program.
-    Private Shared Function shipped(folder As String, fnam As String) As String
-        Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), folder, fnam)
-    End Function
-
     ' A work space as the first start leaves it, with the demonstration file loaded in the main window.
     Private Shared Function demo_site() As Form1
         work_space()

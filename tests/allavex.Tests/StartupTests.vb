@@ -35,11 +35,6 @@ Public Class StartupTests
         Return d
     End Function
 
-    ''' <summary>The support files shipped next to the program.</summary>
-    Private Shared Function shipped(folder As String, fnam As String) As String
-        Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), folder, fnam)
-    End Function
-
     ''' <summary>A workspace holding the shipped demonstration file, as the start leaves it.</summary>
     Private Shared Function demo_workspace() As String
         system_work_path = new_dir()
