@@ -94,6 +94,7 @@ Partial Public Class Form1
         End If
 
         gp_brush.Color = Color.Blue
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New System.Drawing.Font("Microsoft Sans Serif", 18, GraphicsUnit.Pixel)
 
         ' just_map leaves the list screen as it is and writes the message only on the map.
@@ -322,6 +323,7 @@ Partial Public Class Form1
                             gp_brush.Color = Color.Black
                             ' Flag and name text use row height minus 12, so 12 pixels at 24 and
                             ' 18 at 30.
+                            If pb_txta IsNot Nothing Then pb_txta.Dispose()
                             pb_txta = New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 12), GraphicsUnit.Pixel)
                             n_gra.DrawString(atext, pb_txta, gp_brush, drawRect2, format_right)
                         End If
@@ -334,6 +336,7 @@ Partial Public Class Form1
                             End If
                         End If
 
+                        If pb_txta IsNot Nothing Then pb_txta.Dispose()
                         pb_txta = New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 12), GraphicsUnit.Pixel)
                         n_gra.DrawString(atext, pb_txta, cell_txt_col, drawRect, format_left)
 
@@ -408,11 +411,13 @@ Partial Public Class Form1
                                 If frog = 0 Then
                                     ' Font pixel size follows row height: 24 gives 11 for titles
                                     ' and 14 for cells, 30 gives 17 and 20.
-                                    pb_txta = New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 13), GraphicsUnit.Pixel) 'set font size based on current zoom to screen
-                                    n_gra.DrawString(atext, pb_txta, cell_txt_col, drawRect, format_centre)
+                                    Using cell_font As New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 13), GraphicsUnit.Pixel) 'set font size based on current zoom to screen
+                                        n_gra.DrawString(atext, cell_font, cell_txt_col, drawRect, format_centre)
+                                    End Using
                                 Else
-                                    pb_txta = New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 10), GraphicsUnit.Pixel) 'set font size based on current zoom to screen
-                                    n_gra.DrawString(atext, pb_txta, cell_txt_col, drawRect, format_centre)
+                                    Using cell_font As New System.Drawing.Font("Microsoft Sans Serif", CSng(list_scrn_row_hgt - 10), GraphicsUnit.Pixel) 'set font size based on current zoom to screen
+                                        n_gra.DrawString(atext, cell_font, cell_txt_col, drawRect, format_centre)
+                                    End Using
                                 End If
                             End If
                         End If
@@ -442,16 +447,18 @@ Partial Public Class Form1
         ' Text under 5 pixels is not drawn; long text is cut with an ellipsis to fit the box.
         If tsize < 5 Then Exit Sub
 
-        pb_txta = New System.Drawing.Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
-        Dim sf_base As New StringFormat
-        sf_base.Trimming = StringTrimming.EllipsisCharacter
-        sf_base.Alignment = StringAlignment.Center
-        Dim rectBase1 As New RectangleF(xx1, yy1, ww1, hh1)
-        gp_brush.Color = Color.Black
-        naz = Trim(naz)
-        If naz <> "" Then
-            n_gra.DrawString(naz, pb_txta, gp_brush, rectBase1, sf_base)
-        End If
+        Using field_font As New System.Drawing.Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
+            Using sf_base As New StringFormat
+                sf_base.Trimming = StringTrimming.EllipsisCharacter
+                sf_base.Alignment = StringAlignment.Center
+                Dim rectBase1 As New RectangleF(xx1, yy1, ww1, hh1)
+                gp_brush.Color = Color.Black
+                naz = Trim(naz)
+                If naz <> "" Then
+                    n_gra.DrawString(naz, field_font, gp_brush, rectBase1, sf_base)
+                End If
+            End Using
+        End Using
 
     End Sub
 
