@@ -315,6 +315,7 @@ Partial Public Class Form1
 
         If txt_sz < 9 Then
             txt_sz = 9
+            If pb_txta IsNot Nothing Then pb_txta.Dispose()
             pb_txta = New System.Drawing.Font("Microsoft Sans Serif", txt_sz, System.Drawing.GraphicsUnit.Pixel)
             sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
         End If
@@ -323,6 +324,7 @@ Partial Public Class Form1
 
         If txt_sz = 0 Then Exit Sub
 
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New System.Drawing.Font("Microsoft Sans Serif", txt_sz, System.Drawing.GraphicsUnit.Pixel)
 
         sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
