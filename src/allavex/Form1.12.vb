@@ -255,6 +255,7 @@ Partial Public Class Form1
                 gg = gp_colour.G
                 bb = gp_colour.B
 
+                If hatchBrush IsNot Nothing Then hatchBrush.Dispose()
                 hatchBrush = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DottedDiamond, gp_colour, Color.Transparent)
 
                 m_gra.FillPolygon(hatchBrush, area_points)
@@ -309,6 +310,7 @@ skipp_areaa:
             If somcurr_font_size < 9 Then
                 somcurr_font_size = 9
 
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", somcurr_font_size, GraphicsUnit.Pixel)
 
                 sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
@@ -327,6 +329,7 @@ skipp_areaa:
 
                 '-------------------------------------------------------------------
 
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", somcurr_font_size, GraphicsUnit.Pixel)
 
                 sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
@@ -573,6 +576,7 @@ whole_housebad:
                 gg = gp_colour.G
                 bb = gp_colour.B
 
+                If hatchBrush IsNot Nothing Then hatchBrush.Dispose()
                 hatchBrush = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DottedDiamond, gp_colour, Color.Transparent)
 
                 m_gra.FillPolygon(hatchBrush, house_points)
@@ -627,6 +631,7 @@ skipp_area:
             If somcurr_font_size < 9 Then
                 somcurr_font_size = 9
 
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", somcurr_font_size, GraphicsUnit.Pixel)
 
                 sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
@@ -640,6 +645,7 @@ skipp_area:
 
             If somcurr_font_size <> 0 Then
 
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", somcurr_font_size, GraphicsUnit.Pixel)
                 sizeoftext = TextRenderer.MeasureText(tp, pb_txta)
 
