@@ -103,6 +103,7 @@ Partial Public Class Form1
             gp_rect.X = 0
             gp_rect.Width = 150
             gp_rect.Height = 12
+            If pb_txta IsNot Nothing Then pb_txta.Dispose()
             pb_txta = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
 
             m_gra.DrawString("Tree Shadow Plot", pb_txta, Brushes.Black, gp_rect, format_centre)
@@ -110,6 +111,7 @@ Partial Public Class Form1
             gp_rect.Y = 25
             gp_rect.X = 0
             gp_rect.Height = 25
+            pb_txta.Dispose()
             pb_txta = New Font("Microsoft Sans Serif", 8)
             m_gra.DrawString(tp, pb_txta, Brushes.Black, gp_rect, format_centre)
 
@@ -122,7 +124,9 @@ Partial Public Class Form1
                 End If
             End If
             If Not mapsett_rot_flag Then
-                m_gra.DrawImage(My.Resources.nsew, 147, 3, 50, 50)
+                Using nsew_img As Image = My.Resources.nsew
+                    m_gra.DrawImage(nsew_img, 147, 3, 50, 50)
+                End Using
             Else
 
                 Dim np1, np2, np3 As Point
@@ -148,7 +152,9 @@ Partial Public Class Form1
                 f_array(2) = np3
                 ' DrawImage with three points takes the upper-left, upper-right and lower-left
                 ' corners in that order.
-                m_gra.DrawImage(My.Resources.nsew, f_array)
+                Using nsew_img As Image = My.Resources.nsew
+                    m_gra.DrawImage(nsew_img, f_array)
+                End Using
 
             End If
 
