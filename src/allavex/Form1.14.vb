@@ -51,6 +51,7 @@ Partial Public Class Form1
         Dim new_form1 As New dxf_form
         ' ShowDialog blocks until the map form is closed.
         new_form1.ShowDialog()
+        new_form1.Dispose()
     End Sub
     ''' <summary>
     ''' Picked points are drawn only in the listed map modes. Consecutive picks are joined by red 3
@@ -175,6 +176,7 @@ Partial Public Class Form1
             ' With tsize 2, map_units_factor 1 and zoom_rrate 0.5 the size is 4 pixels, so nothing
             ' is drawn.
             If tsize >= 5 Then
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
                 xx1 = (xx1 - view_xx) / zoom_rrate
                 yy1 = (yy1 - view_yy) / zoom_rrate
@@ -199,6 +201,7 @@ Partial Public Class Form1
         ' map_units_factor 1 and zoom_rrate 0.25 the size is 8 pixels.
         If tsize < 5 Then Exit Sub
         If tsize > 1000 Then Exit Sub
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
         xx1 = (xx1 - view_xx) / zoom_rrate
         yy1 = (yy1 - view_yy) / zoom_rrate
@@ -233,6 +236,7 @@ Partial Public Class Form1
         ' height so the word sits above the point.
         ny1 = CSng((1 * map_units_factor) / zoom_rrate)
         If ny1 < 5 Then Exit Sub
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", ny1, GraphicsUnit.Pixel)
         xx1 = (xx1 - view_xx) / zoom_rrate
         yy1 = (yy1 - view_yy) / zoom_rrate
@@ -495,6 +499,7 @@ Partial Public Class Form1
                 bb = gp_colour.B
                 ' A selected shadow gets a dotted diamond hatch on a transparent background, so
                 ' shapes underneath show through.
+                If hatchBrush IsNot Nothing Then hatchBrush.Dispose()
                 hatchBrush = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.DottedDiamond, gp_colour, Color.Transparent)
                 m_gra.FillPolygon(hatchBrush, polarray)
                 gp_pen.Color = Color.FromArgb(Clayer_systcoll(1))
