@@ -66,6 +66,7 @@ Partial Public Class Form1
                 gg = gp_colour.G
                 bb = gp_colour.B
 
+                If hatchBrush IsNot Nothing Then hatchBrush.Dispose()
                 hatchBrush = New System.Drawing.Drawing2D.HatchBrush _
                                 (Drawing2D.HatchStyle.DottedDiamond, gp_colour, _
                                  Color.Transparent)
@@ -253,8 +254,8 @@ Partial Public Class Form1
 
         On Error Resume Next
 
-        xx1 = txx1 - radiuz
-        yy1 = tyy1 - radiuz
+        xx1 = txx1
+        yy1 = tyy1
 
         xx1 = (xx1 - view_xx) / zoom_rrate
         yy1 = (yy1 - view_yy) / zoom_rrate
@@ -549,6 +550,7 @@ Partial Public Class Form1
         Dim dform As New animator
 
         dform.ShowDialog()
+        dform.Dispose()
 
         cmin = hold_cmin_ANIM
         cday = hold_cday_ANIM
