@@ -393,8 +393,9 @@ Partial Public Class Form1
 
             ' The close hint appears only while the cursor is over the top-left 160 by 160 pixels.
             If e.X < 160 And e.Y < 160 Then
-                pb_txta = New Font("Microsoft Sans Serif", 10, GraphicsUnit.Pixel)
-                m_gra.DrawString("Click To Close", pb_txta, cell_txt_col, zoom_targ_rect, format_centre)
+                Using hint_font As New Font("Microsoft Sans Serif", 10, GraphicsUnit.Pixel)
+                    m_gra.DrawString("Click To Close", hint_font, cell_txt_col, zoom_targ_rect, format_centre)
+                End Using
             End If
             mpb.Refresh()
         End If
