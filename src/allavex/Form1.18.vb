@@ -88,7 +88,7 @@ Partial Public Class Form1
 			scroll_mode = 0
 		End If
 
-		If map_mode = 3951 Then map_mode = 0 : set_snap_off() : update_map_menus() : map_bitmap_status = True : disp_screens(False, True) : Exit Sub
+		If map_mode = 3951 Then map_mode = 0 : set_snap_off() : update_map_menus() : map_bitmap_status = True : changez_database = True : disp_screens(False, True) : Exit Sub
 
 		If map_mode = 333 Then
 			get_snap_or_map_poz(X, Y)
@@ -271,9 +271,14 @@ Partial Public Class Form1
 				a = Val(Trim(inp))
 				' Blank, zero, negative or non-numeric input leaves the scale as it was.
 				If a > 0 Then 'value must be > 0
+					scale_x3 = (map_bitmap_x - map_bitmap_rot_x) / map_bitmap_scale_x
+					scale_y3 = (map_bitmap_y - map_bitmap_rot_y) / map_bitmap_scale_y
 					map_bitmap_scale_x = (a * map_units_factor) / scale_x1
 					map_bitmap_scale_y = (a * map_units_factor) / scale_y1
+					map_bitmap_x = map_bitmap_rot_x + scale_x3 * map_bitmap_scale_x
+					map_bitmap_y = map_bitmap_rot_y + scale_y3 * map_bitmap_scale_y
 					set_bitmap_limits()
+					changez_database = True
 				End If
 			End If
 			set_snap_off()
