@@ -564,6 +564,7 @@ L0:
                 If map_dxf_statas AndAlso lipoo_total <> 0 Then
                     tp = save_mapparr(System.IO.Path.GetFileNameWithoutExtension(dxf_map_pathh))
                     If tp <> "" Then
+                        changez_map = False
                         dxf_map_pathh = tp
                     End If
                 End If
