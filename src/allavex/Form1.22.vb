@@ -376,7 +376,7 @@ Partial Public Class Form1
                             ' current_index. Later ones only widen start or end, never shrink
                             ' them. Shift-clicking the current record changes nothing.
                             If ModifierKeys = Keys.Shift Then
-                                If current_index <> row_line_master + ising - 1 Then
+                                If current_index >= 0 And current_index <> row_line_master + ising - 1 Then
                                     If Not list_select_stat Then
                                         list_select_stat = True
                                         If current_index < row_line_master + ising - 1 Then
