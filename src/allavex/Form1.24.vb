@@ -96,8 +96,8 @@ Partial Public Class Form1
             End If
 
             ' animit runs on the UI thread, so this is where clicks on the stop, direction and
-            ' menu buttons are handled during an animation. Without it anim_runningg could never
-            ' change and the loop in animit would not end. When the form is minimized or the map
+            ' menu buttons are handled during an animation. Without it those clicks would wait
+            ' for the end of the step in animit. When the form is minimized or the map
             ' is 30 pixels or smaller in either direction, this line is not reached.
             Application.DoEvents()
 
@@ -538,7 +538,7 @@ Partial Public Class Form1
     End Sub
     Private Sub animit()
         ' Only a value of 0 ends the loop, and it is set by Button30, Button41 or Button38 while
-        ' DoEvents runs inside dspar_ANIM. A negative value steps backward and a positive value
+        ' DoEvents runs inside dspar_ANIM or this loop. A negative value steps backward and a positive value
         ' steps forward.
         While anim_runningg <> 0
             If calc_alt_and_lan_check_sm2(True, time_is_local, cmin, cday, cmonth) = True Then
@@ -555,6 +555,7 @@ Partial Public Class Form1
                 cmin = cmin + Val(iv_combo.Text)
                 If cmin > 1200 Then cmin = 240
             End If
+            Application.DoEvents()
         End While
     End Sub
 
@@ -580,8 +581,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub note_but_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles note_but.Click
-        Dim aa As New notes
-        aa.ShowDialog()
+        Using aa As New notes
+            aa.ShowDialog()
+        End Using
         set_note_butcol()
     End Sub
 
