@@ -128,7 +128,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem32_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem32.Click
-        If do_yesno_box("operation", "") Then
+        If map_bitmap_status AndAlso do_yesno_box("operation", "") Then
             ' The image is rescaled about its rotation anchor. The offset from the anchor is
             ' divided by the old scale to get pixels, then multiplied by the new scale. With an
             ' offset of 40 at scale 0.1 (400 px) and a new scale of 0.05, the offset becomes 20.
