@@ -183,6 +183,7 @@ Partial Public Class Form1
         sr.ReadLine()
 
 
+        Try
         Do While sr.Peek >= 0
             tp = Trim(sr.ReadLine)
             If Len(tp) Then
@@ -251,8 +252,9 @@ Partial Public Class Form1
                 End If
             End If
         Loop
-
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         ' The function returns True even when no entity was stored. map_dxf_statas is the only
         ' sign that the map holds drawing data.
