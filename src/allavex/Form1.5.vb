@@ -41,6 +41,7 @@ Partial Public Class Form1
         sr.ReadLine()
 
 
+        Try
         While sr.Peek >= 0
             tp = Trim(sr.ReadLine())
             ' Only lines starting with "@" and carrying at least one character after the
@@ -92,7 +93,9 @@ Partial Public Class Form1
 
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         ' The arrays grew in chunks while reading. They are trimmed here to the exact counts read.
         chk_array("lipodk", lipoo_total, -1, True)
