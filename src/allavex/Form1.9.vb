@@ -486,6 +486,7 @@ Namespace allavex
                 ' Text smaller than 5 or larger than 1000 pixels at this zoom is not drawn.
                 If sx1 < 5.0! Or sx1 > 1000.0! Then do_entity = False : Exit Function '>>>
 
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", sx1, GraphicsUnit.Pixel)
 
                 xx1 = (lipod_xy_stak(0, lipodixx(gp_mint) + 2) - view_xx) / zoom_rrate
