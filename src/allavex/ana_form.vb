@@ -555,8 +555,8 @@ Public Class ana_form
     ''' <summary>
     ''' Builds a tab-separated table of monthly shadow durations on the 21st from a scan file and
     ''' puts it on the clipboard. A non-empty fullpath is used as is; otherwise fn is taken relative
-    ''' to the scan folder. Returns -1 when no name is given or the file is missing or cannot be
-    ''' opened, else 0.
+    ''' to the scan folder. Returns -1 when no name is given, the file is missing or cannot be
+    ''' opened, or it holds no sample lines, else 0.
     ''' </summary>
     Private Function load_calc_shadd_filee(ByVal fn As String, ByVal fullpath As String) As Short
         '1st param = blank string / actual filename
@@ -685,6 +685,7 @@ skip123:
                 End If
             End If
         End While
+        If lastmon < 0 Then sr.Close() : Return -1
         If Dsp_scan_type = 0 Then
             tb_out = tb_out + shadow.months(lastmon) + vbTab
             tb_out = tb_out + ci(countd * Dsp_scan_rate) + vbTab
