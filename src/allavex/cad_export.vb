@@ -94,7 +94,7 @@ Public Class cad_export
     ''' </summary>
     Private Function make_cat_colourrr(ByVal doing_DXF As Boolean) As String
         If cat_list_count = 0 Then
-            Return CStr(False)
+            Return ""
         End If
         Dim doog As String = ""
         get_true_or_field_value_return_index = get_field_index_from_name("category")
@@ -440,7 +440,13 @@ Public Class cad_export
                     Next
 
                     If xya_plot_array_count <> 0 Then
-                        process_set_laya_for_poss_cata(15, use_cat_trueLine_cols)
+                        If sing_cat_cb.Checked = True Then
+                            sw.Write("-color" & nl)
+                            sw.Write(CStr(Clayer_cciii(15)) & nl)
+                        Else
+                            install_a_SCRIPT_layer(Clayer_layername(15), Clayer_cciii(15))
+                            do_layer_set(Clayer_layername(15))
+                        End If
                         ' The polyline takes the first point, then w 0 0 for zero start and end
                         ' width, then the remaining points, and c closes it.
                         sw.Write("pline" & nl)
@@ -459,7 +465,13 @@ Public Class cad_export
                         sw.Write("-color" & nl)
                         sw.Write("bylayer" & nl)
                         If show_structure_shadow_hatch = True Then
-                            process_set_laya_for_poss_cata(14, use_cat_truefill_cols)
+                            If sing_cat_cb.Checked = True Then
+                                sw.Write("-color" & nl)
+                                sw.Write(CStr(Clayer_cciii(14)) & nl)
+                            Else
+                                install_a_SCRIPT_layer(Clayer_layername(14), Clayer_cciii(14))
+                                do_layer_set(Clayer_layername(14))
+                            End If
                             do_hatch(i)
                             sw.Write("-color" & nl)
                             sw.Write("bylayer" & nl)
@@ -678,7 +690,7 @@ Public Class cad_export
                             sw.Write("pline" & nl)
                             For ww = 0 To xya_plot_array_count - 1
                                 sw.Write(xya_plot_array(1, ww) & "," & xya_plot_array(2, ww) & nl)
-                                If i = 0 Then
+                                If ww = 0 Then
                                     sw.Write("w" & nl)
                                     sw.Write(CStr(0) & nl)
                                     sw.Write(CStr(0) & nl)
@@ -862,7 +874,7 @@ Public Class cad_export
                         sw.Write("pline" & nl)
                         For vc = 0 To xya_plot_array_count - 1
                             sw.Write(xya_plot_array(1, vc) & "," & xya_plot_array(2, vc) & nl)
-                            If i = 0 Then
+                            If vc = 0 Then
                                 sw.Write("w" & nl)
                                 sw.Write(CStr(0) & nl)
                                 sw.Write(CStr(0) & nl)
@@ -2111,7 +2123,7 @@ Public Class cad_export
                                     If use_mtext_cb.Checked = True Then
                                         process_DXF_layar(6, False)
                                         chunk = ""
-                                        do_a_DXF_Mtext(ta, xx1, yy1, size_target_text * map_units_factor)
+                                        do_a_DXF_Mtext(ta, xx1, yy1, size_tree_textt * map_units_factor)
                                         If send_to_file = True And chunk <> "" Then
                                             sw.Write(chunk)
                                         End If
@@ -2455,6 +2467,7 @@ Public Class cad_export
             Return False
         End If
         If create_sw(fnam) = False Then
+            sr.Close()
             Return False
         End If
         ' Only a line that is exactly one of the markers is replaced. Any other line passes
