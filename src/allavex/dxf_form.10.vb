@@ -17,8 +17,9 @@ Partial Public Class dxf_form
         ' False.
         On Error GoTo escaper
         ' In box-display-only mode every entity is black, and the layer visibility tests below are
-        ' not applied. The pen width is left as the last call set it.
+        ' not applied. The pen width is set back to 1.
         If boun_boxx_dspit And Not boun_boxx_markit Then
+            dspar_pen.Width = 1
             dspar_pen.Color = Color.Black
         Else
             dspar_pen.Width = 1
@@ -527,6 +528,7 @@ Partial Public Class dxf_form
                 Return False
             Else
                 ' A new font object is made for every text drawn.
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", sx1, GraphicsUnit.Pixel)
             End If
             xx1 = (lipod_xy_stak(0, lipodixx(gp_mint) + 2) - view_xx) / zoom_rrate
