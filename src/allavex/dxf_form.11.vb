@@ -583,10 +583,10 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
         ofd.InitialDirectory = ""
         ofd.FileName = ""
         tp = "(ESRI format) Shape File"
+        ofd.Title = tp
         If typi = 0 Then ofd.Title = "Open " & tp
         If typi = 1 Then ofd.Title = "Merge " & tp
 
-        ofd.Title = tp
         ofd.Filter = "SHP Files [SHP]|*.shp"
 
 
@@ -881,14 +881,9 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
 
 
         deselect_laya()
-        ' Clear the source paths so a later save names the file from the loaded map path.
-        loaded_dxf_pathh = ""
-        loaded_shp_path = ""
 
-        boun_box = False
         Dim hh As String = Form1.start_load_map
         If hh = "" Then Exit Sub
-        boun_box = False
         dxf_tc.SelectedIndex = 1
         abox_tb.Text = ""
         current_nlayers = -1
@@ -902,6 +897,12 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
         ' A negative result means the load failed or was abandoned. The current state is left as
         ' is.
         If kl < 0 Then Exit Sub
+
+        ' Clear the source paths so a later save names the file from the loaded map path.
+        loaded_dxf_pathh = ""
+        loaded_shp_path = ""
+
+        boun_box = False
 
         do_message("Opening AxciScape Map File...")
         ' The result also tells the format: 0 is the early single-layer format and 1 is V1.08.
