@@ -335,6 +335,7 @@ Ennd:
         ' Unloading clears both change flags only if the user agrees to discard changes.
         If mapa_changes = True Then If do_yesno_box("changes_smp", "") = False Then Exit Sub
         changez_map = False
+        mapa_changes = False
         reset_to_no_mapp()
     End Sub
 
