@@ -90,7 +90,7 @@ Partial Public Class dxf_form
             FalseE = 400000
             FalseNN = -100000
             ScaleFactorF0 = 0.9996012717
-            e2 = 0.0066705397616
+            e2 = (aa * aa - bb * bb) / (aa * aa)
             Lon0 = -0.034906585039886591
             Lat0 = 0.85521133347722145
         End If
@@ -141,7 +141,7 @@ Partial Public Class dxf_form
         Dim bd, os As Double
         bd = roti
         ' Y values are negated around the bearing calls and negated back afterwards.
-        x1 = get_distance_double(0, 0, yic, py1)
+        x1 = get_distance_double(0, 0, px1, py1)
         If Double.IsNaN(x1) = True Then x1 = 0
         y1 = get_bearingd(0, 0, px1, py1 * -1)
         If Double.IsNaN(y1) = True Then y1 = 0
@@ -161,6 +161,9 @@ Partial Public Class dxf_form
 
     Private Sub copy_to_mbit()
 
+        If c_gra IsNot Nothing Then
+            c_gra.Dispose()
+        End If
         c_gra = Graphics.FromImage(c_bit)
         q_gra.DrawImage(c_bit, 0, 0)
 
@@ -317,7 +320,7 @@ Partial Public Class dxf_form
                 ElseIf qq = "\" Then
                     skipnext = True : s2f1 = False : s2f2 = False
                 Else
-                    outstring = outstring & qq
+                    outstring = outstring & qq : s2f1 = False
                 End If
 
             End If
