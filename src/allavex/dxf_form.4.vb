@@ -476,7 +476,7 @@ magictag1:
                                                 Next
                                                 If lmc < 0 Then GoTo allwritten
                                                 If lmc = 2 Then
-                                                    If iii > 1 Then
+                                                    If iii > 0 Then
                                                         chk_dxf_array("lip", 1000, 1, False)
                                                         lipoka(0, lipoo_total) = 29
                                                         lipoka(1, lipoo_total) = cur_layerr
@@ -1890,6 +1890,7 @@ allwritten:
                         Application.DoEvents()
 
                         If abort_dxf_conv = True Then
+                            sr.Close()
                             Return -15
                         End If
 
@@ -2142,6 +2143,7 @@ allwritten:
 
             Return 0
 kill_me:
+            If sr IsNot Nothing Then sr.Close()
             Return -13
 
         End Function
