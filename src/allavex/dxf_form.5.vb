@@ -146,25 +146,30 @@ Partial Public Class dxf_form
                     ' The pair right after $ACADVER must carry code 1, or the file is refused with
                     ' -11.
                     If Val(file_linea) <> 1 Then
+                        sr.Close()
                         convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -11
                         Exit Function
                     End If
 
                     ' These version values are refused with -10; any other value is accepted.
                     If file_lineb.ToUpper = "AC1006" Then
+                        sr.Close()
                         convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -10
                         Exit Function
                     End If
                     If file_lineb.ToUpper = "AC1009" Then
+                        sr.Close()
                         convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -10
                         Exit Function
                     End If
 
                     If file_lineb.ToUpper = "AC1012" Then
+                        sr.Close()
                         convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -10
                         Exit Function
                     End If
                     If file_lineb.ToUpper = "AC1014" Then
+                        sr.Close()
                         convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -10
                         Exit Function
                     End If
@@ -181,6 +186,7 @@ Partial Public Class dxf_form
                 ' Reaching ENTITIES before $ACADVER returns -11. A file with neither is read to
                 ' the end, adds nothing in this loop, and still returns 0.
                 If Val(file_linea) = 2 And file_lineb.ToUpper = "ENTITIES" Then
+                    sr.Close()
                     convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -11
                     Exit Function
                 End If
@@ -629,7 +635,7 @@ Partial Public Class dxf_form
                                             If run_type < 0 Then Exit Do
 
                                             If run_type = 2 Then
-                                                If for_check > 1 Then
+                                                If for_check > 0 Then
                                                     lipoka(0, lipoo_total) = 29
                                                     lipoka(1, lipoo_total) = cur_layerr
                                                     lipoka(2, lipoo_total) = block_idd
@@ -724,7 +730,7 @@ Partial Public Class dxf_form
 
                                         ' Trailing straight vertices from run_start to the end.
                                         ' Here for_check counts them exactly.
-                                        If for_check > 1 And run_type <> 2 Then
+                                        If (for_check > 1 Or (for_check = 1 And closed_flag And arc_count > 0)) And run_type <> 2 Then
 
                                             lipoka(0, lipoo_total) = 29
                                             lipoka(1, lipoo_total) = cur_layerr
@@ -1110,8 +1116,8 @@ Partial Public Class dxf_form
                                 ellipse_extrusion_reject_count += 1
                                 point_text = False
                             End If
-                            clr_flags()
                         End If
+                        clr_flags()
 
                         If point_text Then
 
@@ -1227,7 +1233,7 @@ Partial Public Class dxf_form
                                 If pixel_x >= 360 Then pixel_x -= 360
                                 update_array(pixel_x)
 
-                                If arc_y_index > 1 Then
+                                If arc_y_index > 1 AndAlso check_entity_processing_permitted(block_idd) = False Then
                                     for_check = 0
                                     ' The header slot is pushed with zeros and patched once the
                                     ' point count is known. The ellipse is stored with flag 0 even
@@ -2174,6 +2180,7 @@ Partial Public Class dxf_form
                 line_count = 0
                 Application.DoEvents()
                 If abort_dxf_conv Then
+                    sr.Close()
                     convert_dxfxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx = -15
                     Exit Function
                 End If
