@@ -139,10 +139,9 @@ Partial Public Class dxf_form
                         ' two skipped ones, so one in three is kept.
                         If doing_shp_reduce = True Then
                             doing_shp_reduce_countt = doing_shp_reduce_countt - 1
-                            ' Return True ends the whole record here, not just this segment, so
-                            ' the rest of this record's segments are not stored. The stream stays
-                            ' aligned because every point was already read.
-                            If doing_shp_reduce_countt >= 0 Then Return True
+                            ' A skipped segment moves on to the next segment of this record. The
+                            ' stream stays aligned because every point was already read.
+                            If doing_shp_reduce_countt >= 0 Then GoTo jjkk2
                             doing_shp_reduce_countt = doing_shp_reduce_count_reset
                         End If
 
@@ -316,7 +315,8 @@ gi:
                           ByVal b6 As Byte, _
                           ByVal b7 As Byte, _
                           ByVal b8 As Byte) As Double
-        Return (((((((((((((((0.0 + b8) << 8) + CDbl(b7)) << 8) + CDbl(b6)) << 8) + CDbl(b5)) << 8) + CDbl(b4)) << 8) + CDbl(b3)) << 8) + CDbl(b2)) << 8) + CDbl(b1))
+        Return BitConverter.Int64BitsToDouble((CLng(b8) << 56) Or (CLng(b7) << 48) Or (CLng(b6) << 40) Or (CLng(b5) << 32) Or _
+                                              (CLng(b4) << 24) Or (CLng(b3) << 16) Or (CLng(b2) << 8) Or CLng(b1))
     End Function
 
 
