@@ -398,6 +398,7 @@ feal_line_count += 1
 export_data(expo_cb.SelectedIndex) = repack_fexport()
 dsp_ttlist()
 ttb.SelectedIndex = feal_line_count - 1
+export_changes = True
 End Sub
 
 Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -586,6 +587,10 @@ If tisk = False Then
 temp = temp & wo & nl
 End If
 Next bc
+' Restore the options of the selected column so the shown list matches the spec arrays again.
+If ttb.SelectedIndex >= 0 Then
+load_sp_array(feal_line(ttb.SelectedIndex))
+End If
 Return temp
 End Function
 
@@ -683,6 +688,9 @@ ig_ef = False
 End Sub
 Private Sub dsp_feld()
 clr_edit_feld()
+If ttb.SelectedIndex < 0 Then
+Exit Sub
+End If
 for_laba.Text = get_primary_field(feal_line(ttb.SelectedIndex))
 If ig_expo = True Then
 Exit Sub
@@ -833,6 +841,7 @@ End If
 If edit_dpec_cb.SelectedIndex = 5 Then
 spec_kode(sp_edit) = "g"
 doke = True
+koko = True
 End If
 If edit_dpec_cb.SelectedIndex = 6 Then
 spec_kode(sp_edit) = "h"
@@ -912,6 +921,9 @@ edit_but.Enabled = False
 sp_edit = spec_lb.SelectedIndex
 End Sub
 Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add_but.Click
+If ttb.SelectedIndex < 0 Then
+Exit Sub
+End If
 gp_return_text = ""
 ' The kind is the one shown in the option editor, "Add Field" when none is shown. The editor
 ' then opens on the new option.
