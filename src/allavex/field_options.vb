@@ -421,8 +421,8 @@ Public Class field_options
         cat_list_colrs(cat_list_count) = 0
         cat_list_count = cat_list_count + 1
         load_catta()
-        cat_lb.SelectedIndex = cat_list_count - 1
         ignore_cat_lb = False
+        cat_lb.SelectedIndex = cat_list_count - 1
     End Sub
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         'delete
@@ -525,8 +525,8 @@ Public Class field_options
         typ_list_count = typ_list_count + 1
         Call load_typa()
         'select the next one
-        type_lb.SelectedIndex = typ_list_count - 1
         ignore_cat_lb = False
+        type_lb.SelectedIndex = typ_list_count - 1
     End Sub
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         If typ_list_count = 0 Then Exit Sub
