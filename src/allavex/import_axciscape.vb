@@ -42,6 +42,7 @@ Public Class import_axciscape
         End If
         If Len(filterr) > 5 Then
             If Mid(filterr, 1, 5) = "AQ7vi" Then
+                ucp_defa_cb.Checked = False
                 unpack_list_strings(Mid(filterr, 6))
                 If unpack_listval_count = 0 Then GoTo len0
                 For gb = 0 To unpack_listval_count - 1
@@ -168,7 +169,7 @@ len0:
         End If
         ' Only the records this import adds are remapped; a merge keeps the existing ones as they are.
         Dim first_new As Integer = If(add_edb_cb.Checked, data_count, 0)
-        If Not Form1.load_true_database(True, False, axciscape_filename, False, add_edb_cb.Checked, True) Then Me.Close()
+        If Not Form1.load_true_database(True, False, axciscape_filename, False, add_edb_cb.Checked, True) Then Me.Close() : Exit Sub
         If data_count <= 0 Then Me.Close()
         Dim gaa As Integer, gac As Boolean
         Dim gab As Integer
