@@ -311,6 +311,8 @@ Partial Module main_mod
         gx = New Region(gp)
         ' Replace discards any clip left from an earlier area.
         P_gra.SetClip(gx, System.Drawing.Drawing2D.CombineMode.Replace)
+        gx.Dispose()
+        gp.Dispose()
 
     End Sub
     ''' <summary>
