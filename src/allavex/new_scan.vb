@@ -237,7 +237,7 @@ skip1:
         end_month = end_month_cb.SelectedIndex
         ' Equal months are allowed. A range that wraps the year, such as November to February, is
         ' rejected.
-        If start_month > end_month Then
+        If start_month < 0 Or start_month > end_month Then
             scan_error_code = -24
             If er_tb.Text <> "" Then er_tb.Text = er_tb.Text & nl
             tp = "End month must be higher than start month."
@@ -495,12 +495,13 @@ sc1:
     End Sub
 
     Private Sub targ_clb_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles targ_clb.ItemCheck
-
+        ' Deferred so the validation sees the new checked state.
+        Me.BeginInvoke(New MethodInvoker(Sub() process_for_actiom(False)))
     End Sub
 
     ''' <summary>
-    ''' Validation runs here rather than in ItemCheck, because ItemCheck fires before the checked
-    ''' state changes and would see the old state.
+    ''' Validation runs here, and from ItemCheck only deferred, because ItemCheck fires before the
+    ''' checked state changes and would see the old state.
     ''' </summary>
     Private Sub targ_clb_SelectedIndexChanged(sender As Object, e As EventArgs) Handles targ_clb.SelectedIndexChanged
         process_for_actiom(False)
