@@ -12,7 +12,7 @@ Public Class notes
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        If notes_user_notes <> notes_tb.Text Then
+        If notes_user_notes <> clean_text(conv_1310_into_woop(notes_tb.Text, "^")) Then
             changez_database = True
         End If
         If notes_user_dispp <> notes_cb.Checked Then
@@ -21,7 +21,7 @@ Public Class notes
         notes_user_notes = clean_text(conv_1310_into_woop(notes_tb.Text, "^"))
         notes_user_dispp = notes_cb.Checked
         ' Notes holding only whitespace are saved as an empty string.
-        If Trim(notes_user_notes) = "" Then
+        If notes_tb.Text.Trim() = "" Then
             notes_user_notes = ""
         End If
         Me.Close()
