@@ -73,6 +73,7 @@ Public Class set_col_laya
             sck_lab.Text = cci_form.cci_vala
             kol_lab.BackColor = cci_form.dsc_lab.BackColor
         End If
+        cci_form.Dispose()
 
     End Sub
 
