@@ -265,8 +265,10 @@ L0:
     End Sub
     Private Sub update_lat_degmin()
         cas1_single = latdecbox.Text
-        lat_deg.Value = get_deg(cas1_single * (Math.PI / 180))
-        lat_sec.Value = get_min(cas1_single * (Math.PI / 180))
+        ' Degrees and minutes both come from the value rounded to whole minutes, so 51.9999 and 52
+        ' both give 52 degrees 0 minutes. lat_deg holds the sign.
+        lat_deg.Value = Fix(Math.Round(cas1_single * 60) / 60)
+        lat_sec.Value = Math.Abs(Math.Round(cas1_single * 60)) Mod 60
     End Sub
     ''' <summary>
     ''' Takes radians and returns the minutes part of the absolute angle, rounded. The sign is
@@ -587,6 +589,7 @@ L0:
         End If
 
         If create_sw(system_work_path & "\Active\" & lat_file_name) = False Then
+            sr.Close()
             MsgBox("File not created")
             Exit Sub
         End If
