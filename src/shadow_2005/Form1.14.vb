@@ -286,7 +286,7 @@ hhh7:
         If y1 > y2 Then cas1_single = y2 : y2 = y1 : y1 = cas1_single
         If soperation = 6 Then
             dsp_flag = False
-            bit_zoom = pb_main.Width / (x2 - x1)
+            If x2 > x1 Then bit_zoom = pb_main.Width / (x2 - x1)
             vb_hsb.Value = x1 + (x2 - x1) / 2
             vb_vsb.Value = y1 + (y2 - y1) / 2
             dsp_flag = True
