@@ -37,6 +37,7 @@ Inherits System.Windows.Forms.Form
 		If trash <> "" Then
 			' sr is a class field and not a local, so every return path below closes it itself.
 			sr = New System.IO.StreamReader(System.IO.File.Open(nomm, IO.FileMode.Open, IO.FileAccess.Read))
+			Try
 			ubb = 1
 			inp = sr.ReadLine() 'ID of file
 			' This positional project format is checked before hum is looked at, so it loads as a
@@ -206,9 +207,9 @@ Inherits System.Windows.Forms.Form
 				
 				
 				' A ScrollBar throws if Value is set outside its Minimum to Maximum range, so the
-				' saved view position must fit the current bars.
-				vb_hsb.Value = view_x
-				vb_vsb.Value = view_y
+				' saved view position is held within the current bars.
+				vb_hsb.Value = Math.Max(vb_hsb.Minimum, Math.Min(vb_hsb.Maximum, view_x))
+				vb_vsb.Value = Math.Max(vb_vsb.Minimum, Math.Min(vb_vsb.Maximum, view_y))
 				
 				
 				chk_slidzz()
@@ -881,8 +882,8 @@ Inherits System.Windows.Forms.Form
 					End If
 				End If
 				
-				vb_hsb.Value = view_x
-				vb_vsb.Value = view_y
+				vb_hsb.Value = Math.Max(vb_hsb.Minimum, Math.Min(vb_hsb.Maximum, view_x))
+				vb_vsb.Value = Math.Max(vb_vsb.Minimum, Math.Min(vb_vsb.Maximum, view_y))
 				history_count = Len(notes_win.note_tb.Text)
 				chk_slidzz()
 				set_dst(0, cyeara)
@@ -904,6 +905,9 @@ Inherits System.Windows.Forms.Form
 				ubb = 0
 				Return 2
 			End If
+			Finally
+				sr.Close()
+			End Try
 			
 		Else
 			' Only project loads report a missing file. A missing preference file returns 3
