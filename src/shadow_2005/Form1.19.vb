@@ -30,14 +30,14 @@ Partial Friend Class Form1
             midd_y = e.Y
             x1 = x1 * c
             y1 = y1 * c
-            a = a + x1
-            b = b + y1
             If a = a + x1 Then
                 ' When the cursor has not moved on either axis, leave before touching the
                 ' scrollbars or redrawing.
                 If b = b + y1 Then Exit Sub
                 a = a + x1
                 b = b + y1
+                a = System.Math.Max(vb_hsb.Minimum, System.Math.Min(vb_hsb.Maximum, a))
+                b = System.Math.Max(vb_vsb.Minimum, System.Math.Min(vb_vsb.Maximum, b))
                 ' mmb is True only while the two scrollbar values are written, and is cleared
                 ' again before the redraw.
                 mmb = True
@@ -50,6 +50,8 @@ Partial Friend Class Form1
             Else
                 a = a + x1
                 b = b + y1
+                a = System.Math.Max(vb_hsb.Minimum, System.Math.Min(vb_hsb.Maximum, a))
+                b = System.Math.Max(vb_vsb.Minimum, System.Math.Min(vb_vsb.Maximum, b))
                 mmb = True
                 vb_hsb.Value = a
                 vb_vsb.Value = b
