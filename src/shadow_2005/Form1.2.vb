@@ -610,6 +610,9 @@ Partial Friend Class Form1
 
 bug_err:
 
+        If Not WRESP Is Nothing Then
+            WRESP.Close()
+        End If
         If metho = 1 Then
             tp = "An error has occurred during an attempt to obtain the update status " & _
             "file from the AllaVexow website."
