@@ -188,8 +188,6 @@ Partial Friend Class Form1
             v += 1
             tv.Nodes(4).Nodes(v).Text = ""
             v += 1
-            tv.Nodes(4).Nodes(v).Text = ""
-            v += 1
 
         Else
             ' current_area counts from 1, so every areas array here is read at current_area - 1.
