@@ -205,7 +205,7 @@ Partial Friend Class Form1
         If x1 < 0 Then
             x1 = 0
         End If
-        m_gra.DrawString(tblock_head, pb_txt_bold, Brushes.Black, x1, y1)
+        m_gra.DrawString(tblock_head, pb_txt2_bold, Brushes.Black, x1, y1)
         y1 += 7
 
         y1 += 14
