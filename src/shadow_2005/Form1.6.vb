@@ -24,9 +24,9 @@ Partial Friend Class Form1
         a_string = a_string & "        Location: " & place & nl
 
         If time_type = True Then
-            a_string = a_string & "Calculated for Solar Time" & nl
-        Else
             a_string = a_string & "Calculated for Local Time" & nl
+        Else
+            a_string = a_string & "Calculated for Solar Time" & nl
         End If
 
         a_string = a_string & nl
