@@ -111,6 +111,7 @@ Partial Friend Class Form1
                 ' didn't work either
                 MsgBox("Can not create Settings Folder", MsgBoxStyle.Critical)
                 Me.Close()
+                Exit Sub
             End If
         End If
 
@@ -174,11 +175,12 @@ Partial Friend Class Form1
             sun_h = 5
             ' Width and height must both be under 41, so the limit is 40 x 40 pixels. A rejected
             ' image leaves the placeholder size of 5 x 5.
-            If ss_image.Width < 41 And ss_image.Height < 41 Then
+            If ss_image IsNot Nothing AndAlso ss_image.Width < 41 AndAlso ss_image.Height < 41 Then
                 sun_w = ss_image.Width
                 sun_h = ss_image.Height
                 show_sun = True
-            Else
+            ElseIf ss_image IsNot Nothing Then
+                ss_image.Dispose()
                 ss_image = Nothing
                 MsgBox("The SUN graphic is larger than the maximum size of 40 x 40 pixels.", MsgBoxStyle.Critical, "Error in Load Bitmap")
             End If
@@ -210,11 +212,12 @@ Partial Friend Class Form1
             compass_lock = True
             ' The limit is 60 pixels wide by 80 high. Otherwise the 50 x 50 placeholder size
             ' remains.
-            If nsew_image.Width < 61 And nsew_image.Height < 81 Then
+            If nsew_image IsNot Nothing AndAlso nsew_image.Width < 61 AndAlso nsew_image.Height < 81 Then
                 compass = True
                 compass_w = nsew_image.Width
                 compass_h = nsew_image.Height
-            Else
+            ElseIf nsew_image IsNot Nothing Then
+                nsew_image.Dispose()
                 nsew_image = Nothing
                 MsgBox("The NSEW graphic is larger than the maximum size of 60 x 80 pixels.", MsgBoxStyle.Critical, "Error in Load Bitmap")
             End If
