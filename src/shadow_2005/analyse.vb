@@ -650,6 +650,7 @@ Partial Friend Class analyse
         ' OpenOrCreate means a missing file is created empty rather than raising an error, so the
         ' read loop does nothing.
         sr_ascr = New System.IO.StreamReader(System.IO.File.Open(napp_path & "ana_year_scan_file.tmp", IO.FileMode.OpenOrCreate))
+        Try
         ' Both buffers are cleared before reading, so an empty read leaves all zeros rather than
         ' the previous day's values.
         For ana_loop3 = 0 To 1439
@@ -922,7 +923,9 @@ Partial Friend Class analyse
                 End If
             End If
         End While
+        Finally
         sr_ascr.Close()
+        End Try
         If scag_month = 13 Or scag_day = 33 Then Return False Else Return True
     End Function
 
@@ -977,6 +980,7 @@ Partial Friend Class analyse
     Private Sub create_txt_file()
         On Error Resume Next
         Kill(sfd.FileName)
+        On Error GoTo 0
         sw_tscr = New System.IO.StreamWriter(System.IO.File.Open(sfd.FileName, IO.FileMode.Create))
     End Sub
 
