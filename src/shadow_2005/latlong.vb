@@ -553,10 +553,11 @@ Friend Class latlong
 
         'If all the above error trapping is passed then convert string to a number.
 
+        If Len(stus) = 0 Then Return 999
         mum = Val(Trim(stus))
 
         'Say the number is 0.
-        If mum = 0 Then Return mum
+        If mum = 0 And nc1 <= 0 And nc2 >= 0 Then Return mum
 
         'If there is a lower limit then exclude anything below it.
         If mum < nc1 Then Return 999
