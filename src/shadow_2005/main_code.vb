@@ -1299,6 +1299,7 @@ skapper:
             adegrees = azi_in_rad - 3.141592653589793
             If adegrees < 0 Then adegrees = adegrees + 6.283185307179586
             shad_thgt = t_hgt_dim / Math.Tan(alt_in_rad)
+            shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
             If shad_shgt <= 100000 Then
                 ' Shadow lengths are capped at 100,000 mm. If capping leaves the crown-base shadow
                 ' longer than the top one, it is set 1000 mm short of it.
@@ -1406,6 +1407,7 @@ skapper:
             adegrees = azi_in_rad - 3.141592653589793
             If adegrees < 0 Then adegrees = adegrees + 6.283185307179586
             shad_thgt = t_hgt_dim / Math.Tan(alt_in_rad)
+            shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
             If shad_shgt <= 100000 Then
                 If shad_thgt > 100000 Then shad_thgt = 100000
                 shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
@@ -1601,8 +1603,8 @@ skapper:
     End Sub
     Friend Function mogdd_hgt(ByVal vip As Int32) As Int32
         If nemoo Then Return vip
-        If tree_hgt_m <> 0 Then Return tree_hgt_m * 1000
-        If tree_hgt_p <> 0 Then Return CInt((vip / 100) * tree_hgt_p)
+        If tree_hgt_m <> 0 Then Return CInt(vip + (tree_hgt_m * 1000))
+        If tree_hgt_p <> 0 Then Return CInt(vip + ((vip / 100) * tree_hgt_p))
         Return vip
     End Function
     ''' <summary>
