@@ -131,7 +131,7 @@ bugger:
 
     Private Sub clear_note()
         notes_win.note_tb.Text = ""
-        history_count = 0
+        history_count = 0 : notes_win.note_tb.Modified = False
     End Sub
 
 End Class

@@ -884,7 +884,7 @@ Inherits System.Windows.Forms.Form
 				
 				vb_hsb.Value = Math.Max(vb_hsb.Minimum, Math.Min(vb_hsb.Maximum, view_x))
 				vb_vsb.Value = Math.Max(vb_vsb.Minimum, Math.Min(vb_vsb.Maximum, view_y))
-				history_count = Len(notes_win.note_tb.Text)
+				history_count = Len(notes_win.note_tb.Text) : notes_win.note_tb.Modified = False
 				chk_slidzz()
 				set_dst(0, cyeara)
 				Call redim_arrays()

@@ -205,7 +205,7 @@ Partial Friend Class Form1
             If (notes_win.note_tb.Text <> "") Then
                 sw.WriteLine("notes_project") : sw.WriteLine(notes_win.note_tb.Text)
             End If
-            cas1_short = cas1_short + 1 : history_count = Len(notes_win.note_tb.Text)
+            cas1_short = cas1_short + 1 : history_count = Len(notes_win.note_tb.Text) : notes_win.note_tb.Modified = False
 
             'save history button screen shot
             sort_history(donn)
