@@ -16,7 +16,7 @@ Partial Friend Class Form1
 
         If chk_ana_changes() = False Then e.Cancel = True : Exit Sub
 
-        save_file("", 1)
+        If napp_path <> "" Then save_file("", 1)
 
         dsp_flag = False
 

@@ -761,8 +761,8 @@ Partial Friend Class Form1
         ' The stored zoom and scroll positions are applied with dsp_flag false, then drawn once.
         dsp_flag = False
         bit_zoom = store_z
-        vb_hsb.Value = store_x
-        vb_vsb.Value = store_y
+        vb_hsb.Value = Math.Max(vb_hsb.Minimum, Math.Min(vb_hsb.Maximum, store_x))
+        vb_vsb.Value = Math.Max(vb_vsb.Minimum, Math.Min(vb_vsb.Maximum, store_y))
         dsp_flag = True
         dsp_scrn()
     End Sub

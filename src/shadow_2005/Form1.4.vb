@@ -523,7 +523,7 @@ Partial Friend Class Form1
                 compass_y = y1
                 m_gra.DrawImage(nsew_image, compass_x, compass_y)
             End If
-        Else
+        ElseIf nsew_image Is Nothing = False Then
             m_gra.DrawImage(nsew_image, compass_x, compass_y)
         End If
 

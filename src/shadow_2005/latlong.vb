@@ -294,8 +294,15 @@ Friend Class latlong
     Private Sub update_lat_degmin()
 
         cas1_single = latdecbox.Text
-        lat_deg.Value = get_deg(cas1_single * 0.017453292F)
-        lat_sec.Value = get_min(cas1_single * 0.017453292F)
+        ' Minutes that round to 60 carry into the degree, away from zero because lat_deg holds the
+        ' sign. For example, 51.9999 becomes 52 degrees 0 minutes.
+        If get_min(cas1_single * 0.017453292F) = 60 Then
+            lat_deg.Value = get_deg(cas1_single * 0.017453292F) + Math.Sign(cas1_single)
+            lat_sec.Value = 0
+        Else
+            lat_deg.Value = get_deg(cas1_single * 0.017453292F)
+            lat_sec.Value = get_min(cas1_single * 0.017453292F)
+        End If
 
     End Sub
 

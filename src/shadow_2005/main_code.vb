@@ -428,6 +428,8 @@ Module main_code
         Dim stummy As String, atummy As Single = tummy
         tummy = Math.Abs(tummy / 0.017453292F)
         Dim tummyy As Single = Int(tummy)
+        ' Minutes that round to 60 carry into the degree.
+        If Math.Round((tummy - tummyy) * 60, 0) = 60 Then tummyy = tummyy + 1 : tummy = tummyy
         If atummy < 0 Then
             stummy = "-"
         Else
