@@ -339,6 +339,8 @@ Module shadow
         eut = tummy
         tummy = Math.Abs(tummy / Rad1)
         sngg = Int(tummy)
+        ' Minutes that round to 60 carry into the degree.
+        If Math.Round((tummy - sngg) * 60, 0) = 60 Then sngg = sngg + 1 : tummy = sngg
         If eut < 0 Then
             get_degrees = "-"
         Else
