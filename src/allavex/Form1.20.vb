@@ -367,8 +367,9 @@ Partial Public Class Form1
                 set_note_butcol()
                 disp_screens(True, True)
                 If fname <> "" AndAlso notes_user_dispp Then
-                    Dim nf As New notes()
-                    nf.ShowDialog()
+                    Using nf As New notes()
+                        nf.ShowDialog()
+                    End Using
                 End If
             End If
 
@@ -417,8 +418,9 @@ Partial Public Class Form1
                 set_note_butcol()
                 disp_screens(True, True)
                 If loaded AndAlso notes_user_dispp Then
-                    Dim nf As New notes()
-                    nf.ShowDialog()
+                    Using nf As New notes()
+                        nf.ShowDialog()
+                    End Using
                 End If
             End If
 

@@ -1064,10 +1064,10 @@ Public Class cad_export
                 DXF_layar_colar_overide = Clayer_cciii(teepo)
             End If
         Else
-            ' In multi-category mode make_cat_layerr can replace the layer name and colour as a
+            ' In multi-category mode make_cat_layerr can replace a tree layer's name and colour as a
             ' side effect; its return value is not needed here. Without multi-category mode, a
             ' category colour becomes only a per-entity override.
-            If mult_cat_cb.Checked = True Then
+            If mult_cat_cb.Checked = True And teepo <> 2 And teepo <> 3 And teepo < 11 Then
                 make_cat_layerr(True, teepo, use_catcol_flag)
             ElseIf use_catcol_flag = True Then
                 DXF_layar_colar_overide = make_cat_colourrr(True)

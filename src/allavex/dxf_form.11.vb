@@ -119,6 +119,7 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
             If load_dxf_filee(ofd.FileName) = False Then
                 lock_unlock_for_dxfmap(True, True)
                 sendscrmess("")
+                mapa_changes = False
                 reset_to_no_mapp()
                 Exit Sub
             End If
@@ -671,6 +672,7 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
                 sendscrmess("")
                 ' A failed open leaves no map. A failed merge keeps the map already loaded.
                 If typi = 0 Then
+                    mapa_changes = False
                     reset_to_no_mapp()
                     Exit Sub
                 End If
@@ -870,6 +872,7 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
             Me.Text = tp
             dxf_map_pathh = tp
             mapa_changes = False
+            changez_map = False
             Return True
         End If
 

@@ -115,12 +115,13 @@ Namespace allavex
                         ' Runs on the pair after the one that set second_header_line, because that
                         ' flag is set further down in the same pass.
                         If Val(li_data) <> 1 Then
+                            sr.Close()
                             Return -11
                         End If
-                        If l_num.ToUpper = "AC1006" Then Return -10
-                        If l_num.ToUpper = "AC1009" Then Return -10
-                        If l_num.ToUpper = "AC1012" Then Return -10
-                        If l_num.ToUpper = "AC1014" Then Return -10
+                        If l_num.ToUpper = "AC1006" Then sr.Close() : Return -10
+                        If l_num.ToUpper = "AC1009" Then sr.Close() : Return -10
+                        If l_num.ToUpper = "AC1012" Then sr.Close() : Return -10
+                        If l_num.ToUpper = "AC1014" Then sr.Close() : Return -10
                         first_header_line = True
                     End If
                     If Val(li_data) = 9 And l_num.ToUpper = "$ACADVER" Then
@@ -128,6 +129,7 @@ Namespace allavex
                     End If
                     If Val(li_data) = 2 And l_num.ToUpper = "ENTITIES" Then
                         ' Invalid at this stage
+                        sr.Close()
                         Return -11
                     End If
                 Else
@@ -548,8 +550,9 @@ magictag1:
                                                 End If
 
                                                 ' Tail run from ixxx to the last vertex, written
-                                                ' only when it has two or more points.
-                                                If iii > 1 Then
+                                                ' only when it has two or more points, or one point
+                                                ' closing back to the first vertex after an arc.
+                                                If iii > 1 Or (iii = 1 And this_place = True And bul <> 0) Then
                                                     chk_dxf_array("lip", 1000, 1, False)
                                                     lipoka(0, lipoo_total) = 29
                                                     lipoka(1, lipoo_total) = cur_layerr
@@ -944,8 +947,8 @@ allwritten:
                                         ellipse_extrusion_reject_count = ellipse_extrusion_reject_count + 1
                                         this_flag = False
                                     End If
-                                    clr_flags()
                                 End If
+                                clr_flags()
                                 If this_flag = True Then
                                     ' The centre's Y is negated once here. The circle and the
                                     ' sampled points below use y1 as it is.

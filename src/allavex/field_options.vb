@@ -602,6 +602,7 @@ Public Class field_options
             ' 0, so the category will then show its index.
             cat_list_colrs(cat_lb.SelectedIndex) = CInt(col_lab.BackColor.ToArgb().ToString())
         End If
+        cc.Dispose()
     End Sub
     Private Sub col_lab_Click(sender As Object, e As EventArgs) Handles col_lab.Click
         Call ciim()

@@ -383,6 +383,7 @@ Public Class user_mapsett
             Alayer_name(cciind) = xx.typ_ind_nme
 
         End If
+        xx.Dispose()
 
     End Sub
 
