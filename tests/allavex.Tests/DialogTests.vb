@@ -204,4 +204,19 @@ Public Class DialogTests
         Assert.Equal(5, cc.cci_vala)
         Assert.Equal(System.Drawing.Color.Blue.ToArgb(), cc.dsc_lab.BackColor.ToArgb())
     End Sub
+
+    <Fact>
+    Public Sub Minutes_that_round_to_sixty_carry_into_the_degrees()
+        Dim ll As New set_lat_long()
+        For Each t In {"51.9999", "52", "62"}
+            ll.latdecbox.Text = t
+            Assert.Equal(Math.Round(CDec(Val(t))), ll.lat_deg.Value)
+            Assert.Equal(0D, ll.lat_sec.Value)
+            ll.longdecbox.Text = "-" & t
+            Assert.Equal(Math.Round(CDec(Val(t))), ll.long_deg.Value)
+            Assert.Equal(0D, ll.long_sec.Value)
+        Next
+        ' The map title shows the site's latitude in the same way.
+        Assert.Equal("52" & Chr(176) & " 00" & Chr(152), get_degrees(CSng(52 * Math.PI / 180)))
+    End Sub
 End Class

@@ -141,6 +141,73 @@ Public Class IoJobTests
         Assert.Equal("@trees~#44~1name~y!~ze~Q~", File.ReadAllText(wp & "\Active\text_export_filters.axr").Trim())
     End Sub
 
+    ' Opens the text export form on a filter file of the given filters, with the one field "name",
+    ' runs job on it and closes it, answering Yes to save the changes.
+    Private Shared Sub with_export_form(filters As String, job As Action(Of export_text))
+        File.WriteAllText(new_work_path() & "\Active\text_export_filters.axr", filters & nl)
+        For k As Integer = 0 To 9
+            export_command_list(k) = "command " & k
+        Next
+        fields_count = 0
+        add_field("name", 101)
+        Dim u As New UiDriver() With {.Answer = Function(t) DialogResult.Yes}
+        u.Run(Sub()
+                  Dim et As New export_text()
+                  et.Show()
+                  job(et)
+                  et.Close()
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Text_export_saves_a_column_added_on_its_own()
+        with_export_form("@trees~#9~", Sub(et)
+                                           et.stb.SelectedIndex = 0
+                                           et.Button1.PerformClick()
+                                       End Sub)
+        Assert.Equal("@trees~#9~1name~Q~", File.ReadAllText(system_work_path & "\Active\text_export_filters.axr").Trim())
+    End Sub
+
+    <Fact>
+    Public Sub Text_export_option_of_a_field_and_text_keeps_its_text()
+        with_export_form("@trees~#9~1name~Q~", Sub(et)
+                                                  et.ttb.SelectedIndex = 0
+                                                  et.add_but.PerformClick()
+                                                  et.edit_dpec_cb.SelectedIndex = 5      ' Field with Text at End
+                                                  et.edit_spec_field_cb.Text = "name"
+                                                  et.edit_spec_text_tb.Text = " m"
+                                                  et.Button13.PerformClick()
+                                              End Sub)
+        Assert.Equal("@trees~#9~1name~xname~y m~zg~Q~", export_data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Text_export_add_option_before_a_column_is_chosen_does_nothing()
+        with_export_form("@trees~#9~1name~Q~", Sub(et)
+                                                  et.add_but.PerformClick()
+                                                  et.edit_dpec_cb.SelectedIndex = 3      ' Insert Text
+                                                  et.edit_spec_text_tb.Text = "!"
+                                                  et.Button13.PerformClick()
+                                              End Sub)
+        Assert.Equal("@trees~#9~1name~Q~", export_data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Text_export_run_leaves_the_options_of_the_selected_column_to_edit()
+        Dim made As String = ""
+        with_export_form("@trees~#9~1name~y<~ze~y!~ze~Q~1name~y>~ze~Q~", Sub(et)
+                                                                           ' An export reads the tree fields the program ensures.
+                                                                           Call New Form1().ensure_file_mandatory_correctorr()
+                                                                           data_count = 1 : data = {"name#Oak~"}
+                                                                           et.ttb.SelectedIndex = 0
+                                                                           made = CStr(call_private(et, "makeit"))
+                                                                           et.spec_lb.SelectedIndex = 0
+                                                                           et.del_but.PerformClick()
+                                                                       End Sub)
+        Assert.Equal("Oak<!" & vbTab & "Oak>" & nl, made)
+        Assert.Equal("@trees~#9~1name~y!~ze~Q~1name~y>~ze~Q~", export_data(0))
+    End Sub
+
     <Fact>
     Public Sub Field_settings_import_from_a_database_takes_its_field_template()
         Dim p As String = temp_file(".asd")
@@ -190,6 +257,13 @@ Public Class IoJobTests
         P_gra.FillRectangle(Brushes.White, 0, 0, 10, 5)
         LOCKBIT_make_lookup_table()
         Assert.Equal(50, countup_Pixy())
+    End Sub
+
+    <Fact>
+    Public Sub The_21st_table_of_a_scan_without_samples_is_refused()
+        Dim p As String = temp_file(".ssf")
+        File.WriteAllLines(p, {"h1", "h2", "h3", "A5", "Z0", "D5", "E5"})
+        Assert.Equal(-1S, CShort(call_private(New ana_form(), "load_calc_shadd_filee", "", p)))
     End Sub
 
 End Class

@@ -175,6 +175,35 @@ Public Class JobTests
         Assert.Equal("12", get_raw_name_data("height", False))
         Assert.Equal("80", get_raw_name_data("uc_percent", False))
     End Sub
+
+    <Fact>
+    Public Sub AxciScape_import_of_a_file_gone_since_the_dialog_opened_leaves_the_records_as_they_were()
+        Dim p As String = axd_file()
+        Dim held() As String = Nothing
+        with_dialog(Function()
+                        demo_site()
+                        held = data.Take(data_count).ToArray()
+                        Return New import_axciscape With {.axciscape_filename = p}
+                    End Function,
+                    Sub(ia)
+                        File.Delete(p)
+                        click(ia.Button1)
+                    End Sub)
+        Assert.Equal(held, data.Take(data_count).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AxciScape_import_restores_an_unchecked_upper_crown_default()
+        Dim p As String = axd_file()
+        Dim checked As Boolean = True
+        with_dialog(Function()
+                        demo_site()
+                        File.WriteAllText(system_work_path & "\System\axci_import_filters.asr", "AQ7viAtname,Chgt,P80," & nl)
+                        Return New import_axciscape With {.axciscape_filename = p}
+                    End Function,
+                    Sub(ia) checked = ia.ucp_defa_cb.Checked)
+        Assert.False(checked)
+    End Sub
     ' The pair of old AllaVexow files shipped with the older program's sources.
     Private Shared Function old_demo(<Runtime.CompilerServices.CallerFilePath> Optional here As String = "") As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "h8_" & Guid.NewGuid().ToString("N"))
@@ -293,6 +322,29 @@ Public Class JobTests
         Assert.Equal(lines.Count(Function(v) v > 75) & ":00", june(4))
         Assert.True(lines.Any(Function(v) v > 0))
         Assert.False(ANAZA_LIVE)
+    End Sub
+
+    <Fact>
+    Public Sub New_scan_feedback_follows_a_check_set_on_the_selected_target()
+        Dim ready As String = "", cleared As String = ""
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   demo_site()
+                   Dim ns As New new_scan()
+                   ns.Show()
+                   ns.scan_name_tb.Text = "k1"
+                   ns.targ_clb.SelectedIndex = 0
+                   ' As the space bar checks the focused target: no change of selection.
+                   ns.targ_clb.SetItemChecked(0, True)
+                   Application.DoEvents()
+                   ready = ns.er_tb.Text
+                   ns.targ_clb.SetItemChecked(0, False)
+                   Application.DoEvents()
+                   cleared = ns.er_tb.Text
+                   ns.Close()
+               End Sub)
+        Assert.Contains("READY TO SCAN", ready)
+        Assert.Contains("No target points have been selected.", cleared)
     End Sub
 #End Region
 
@@ -435,6 +487,26 @@ Public Class JobTests
         Assert.False(still_open)
         Assert.DoesNotContain(ui.Messages, Function(m) m.Contains("Correct Errors"))
     End Sub
+
+    <Fact>
+    Public Sub Field_settings_a_category_added_to_an_empty_list_can_be_renamed()
+        Dim rep As New List(Of String)
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   on_show(Of field_options)(Sub(fo)
+                                                 click(fo.Button8)
+                                                 click(fo.Button7)
+                                                 rep.Add(fo.cat_lab.Text)
+                                                 click(fo.cat_lab)
+                                                 rep.Add(String.Join(",", fo.cat_lb.Items.Cast(Of Object)()))
+                                                 fo.Close()
+                                             End Sub)
+                   answer_boxes(Of edit_string_form)(Function(es) es.es_tb, Function(es) es.okbut, "Q")
+                   click(f.ModifyTemplateFieldsToolStripMenuItem)
+               End Sub)
+        Assert.Equal({"?", "Q"}, rep)
+    End Sub
 #End Region
 
 #Region " the list's menus "
@@ -540,6 +612,83 @@ Public Class JobTests
         Assert.Equal("Old oak" & nl & "TPO 12", shown)
     End Sub
 
+    <Fact>
+    Public Sub Notes_saved_unchanged_stay_unchanged_and_blank_notes_are_emptied()
+        Dim f As Form1 = Nothing, unchanged As Boolean
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   f = demo_site()
+                   notes_user_notes = "Old oak^TPO 12"
+                   on_show(Of notes)(Sub(n) click(n.Button1))
+                   click(f.note_but)
+                   unchanged = Not changez_database
+                   on_show(Of notes)(Sub(n)
+                                         n.notes_tb.Text = vbCrLf & vbTab & vbCrLf
+                                         click(n.Button1)
+                                     End Sub)
+                   click(f.note_but)
+               End Sub)
+        Assert.True(unchanged)
+        Assert.Equal("", notes_user_notes)
+        Assert.NotEqual(Color.DarkOrange, f.note_but.ForeColor)
+    End Sub
+
+#End Region
+
+#Region " the map's image and animation "
+    <Fact>
+    Public Sub A_minimized_animation_still_stops_on_its_stop_button()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   f.WindowState = FormWindowState.Minimized
+                   f.iv_combo.SelectedIndex = 7            ' 15 mins
+                   Dim tm As New Timer With {.Interval = 500}
+                   AddHandler tm.Tick, Sub()
+                                           tm.Stop()
+                                           click(f.Button30)
+                                       End Sub
+                   tm.Start()
+                   ' Play returns only once the stop button has been handled.
+                   click(f.Button18)
+                   cmin = 720                              ' the time the demonstration file set
+               End Sub, 30)
+    End Sub
+
+    <Fact>
+    Public Sub Reset_image_scale_after_the_image_is_removed_changes_nothing()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   click(f.RemoveImageToolStripMenuItem)
+                   click(f.ToolStripMenuItem32)
+               End Sub)
+        Assert.False(map_bitmap_status)
+    End Sub
+
+    <Fact>
+    Public Sub Scaling_the_image_by_a_distance_keeps_its_rotation_centre_and_marks_the_change()
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.OnForm = Function(w)
+                        If w.Text <> "Image Scale" Then Return False
+                        w.Controls.OfType(Of TextBox)().First().Text = "5"
+                        DirectCast(w.AcceptButton, Button).PerformClick()
+                        Return True
+                    End Function
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   ' A 200 x 100 pixel image at scale 1, offset (100, -50) from its rotation centre.
+                   map_bitmap = New Bitmap(200, 100) : map_bitmap_status = True : map_bitmap_rotate = 0
+                   map_bitmap_scale_x = 1 : map_bitmap_scale_y = 1
+                   map_bitmap_rot_x = 0 : map_bitmap_rot_y = 0 : map_bitmap_x = 100 : map_bitmap_y = -50
+                   click(f.ToolStripMenuItem28)
+                   mouse(f.mpb, "Up", 0, 0) : mouse(f.mpb, "Up", 100, 0)
+               End Sub)
+        Assert.NotEqual(1.0, map_bitmap_scale_x)
+        Assert.Equal(100, (map_bitmap_x - map_bitmap_rot_x) / map_bitmap_scale_x, 6)
+        Assert.Equal(-50, (map_bitmap_y - map_bitmap_rot_y) / map_bitmap_scale_y, 6)
+        Assert.True(changez_database)
+    End Sub
 #End Region
 
 #Region " map form "
@@ -668,12 +817,13 @@ Public Class JobTests
         write_full_dxf(p)
         Dim axm As String = temp_file(".axm")
         Dim rep As New List(Of String)
-        changez_map = False
+        ' The main window already holds a map change that is not saved.
+        changez_map = True
         Dim msgs = with_map_form(
             Sub(d)
                 answer_files(d.ofd, p, main_form().sfd, axm)
                 click(d.Button6)
-                rep.Add(lipoo_total & "/" & lipoo_text_total & "/" & File.Exists(axm))
+                rep.Add(lipoo_total & "/" & lipoo_text_total & "/" & File.Exists(axm) & "/" & changez_map)
                 click(d.Button17)
                 rep.Add(d.abox_tb.Text.Contains("Text: 3") & "/" & d.abox_tb.Text.Contains("Layers: 2 (2 visible)"))
                 click(d.UnloadMapToolStripMenuItem)
@@ -706,7 +856,7 @@ Public Class JobTests
                 click(d.erase_is_but)
                 rep.Add(CStr(lipoo_total < n))
             End Sub)
-        Assert.Equal({"20/3/True", "True/True", "False/0", "True/20/3/2", "True", "True", "True", "0/0", "True", "True"}, rep)
+        Assert.Equal({"20/3/True/False", "True/True", "False/0", "True/20/3/2", "True", "True", "True", "0/0", "True", "True"}, rep)
         Assert.StartsWith("AXdmp_901_Z012", File.ReadAllText(axm))
         ' Leaving the form with the erased map unsaved tells the main window of the change.
         Assert.Contains(msgs, Function(m) m.Contains("changes to the System Map"))
@@ -776,6 +926,21 @@ Public Class JobTests
                       End Sub)
         Assert.Equal("5/1/True/1000,1060,-1030,-1000", rep(0))
         Assert.Equal("7/" & Path.GetFileNameWithoutExtension(plots) & ",Wells_" & Path.GetFileNameWithoutExtension(wells).Substring(6) & "/2", rep(1))
+    End Sub
+
+    <Fact>
+    Public Sub A_shape_file_over_the_entity_limit_is_thinned_along_the_whole_line()
+        ' One polyline of 400,001 segments: one in two is kept.
+        Dim p As String = temp_file(".shp")
+        Dim n As Integer = 400002
+        Dim pts(2 * n - 1) As Double
+        For k As Integer = 0 To n - 1
+            pts(2 * k) = k
+        Next
+        write_shp(p, 3, pts)
+        chk_array("dxf_layers", 2, -1, True) : current_nlayers = 0
+        Assert.Equal(0S, CShort(call_private(New dxf_form(), "convert_shpp", CByte(0), p, CShort(0))))
+        Assert.InRange(lipoo_total, 190000, 210000)
     End Sub
 #End Region
 
