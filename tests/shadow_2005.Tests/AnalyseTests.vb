@@ -160,6 +160,19 @@ Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Point_scan_is_not_spoilt_by_a_long_crown_base_shadow_left_by_the_drawing()
+        WithAnalyser(Sub(f, w)
+                         Invoke(f, "add_point")
+                         areas_poz(current_area - 1, 0, 0) = CShort(trees_xpos(current_tree))
+                         areas_poz(current_area - 1, 0, 1) = CShort(trees_ypos(current_tree) - 40)
+                         ' as drawing a tree with a crown base over 10 m in a low sun leaves it
+                         shad_shgt = 150000
+                         w.MenuItem16.PerformClick()
+                         Assert.Equal(100, Scanned(w, 5, 20, 720))
+                     End Sub, False)
+    End Sub
+
+    <Fact>
     Public Sub Views_recolour_and_relayout_the_graph()
         WithAnalyser(Sub(f, w)
                          Dim at = Function() DirectCast(w.ana_pb.Image, Bitmap).GetPixel(CInt(Field(w, "ofst_x")) + 240, CInt(Invoke(w, "calc_vpix", CByte(5), CByte(20))))
@@ -231,6 +244,21 @@ Public Class AnalyseTests
                          Assert.Contains("Scan buffer is empty", w.ai22_lab.Text)
                          Assert.Equal("", w.atb.Text)
                          Assert.False(w.mn_ss.Enabled)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Loading_a_scan_file_with_an_unreadable_height_leaves_the_buffer_free_for_the_next_load()
+        WithAnalyser(Sub(f, w)
+                         Dim good = Path.Combine(dir, "good.axf"), bad = Path.Combine(dir, "bad.axf")
+                         Pick(w.sfd, good, w.mn_ss)
+                         Dim lines = File.ReadAllLines(good)
+                         lines(Array.IndexOf(lines, "ScanStatHeight") + 1) = "high"
+                         File.WriteAllLines(bad, lines)
+                         Pick(w.ofd, bad, w.MenuItem11)
+                         Pick(w.ofd, good, w.MenuItem11)
+                         Assert.Equal(File.ReadAllLines(good), ScanFile())
+                         Assert.Contains("Interval:  60 mins.", w.atb.Text)
                      End Sub)
     End Sub
 

@@ -96,7 +96,12 @@ Public Class MainWindowTests
         w.Dialog = Function(f) False
         w.Ui.Answer = Function(t) DialogResult.Yes
         Directory.CreateDirectory(dir)
-        w.Run(Sub() w.Main.MenuItem29.PerformClick())    ' File > New Project
+        ' File > New Project; a project opened by an earlier test leaves its notes window open,
+        ' which would keep the dialogs from being answered
+        w.Run(Sub()
+                  w.Main.MenuItem29.PerformClick()
+                  notes_win.Hide()
+              End Sub)
     End Sub
 
     ''' <summary>Two trees, an area and a point, the second tree moved off the first.</summary>
@@ -179,6 +184,17 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub A_project_whose_view_lies_outside_the_bars_opens_at_their_end()
+        Dim file = Path.Combine(dir, "farview.atf")
+        IO.File.WriteAllLines(file, {"Arbor-Shadow Project_file: atq5545", "x", "view_x", "20000", "view_y", "-20000"})
+        Dim result As Byte = 9
+        w.Run(Sub() result = w.Main.load_file(file, True, 0, False))
+        Assert.Equal(0, CInt(result))
+        Assert.Equal(10000, w.Main.vb_hsb.Value)
+        Assert.Equal(-10000, w.Main.vb_vsb.Value)
+    End Sub
+
+    <Fact>
     Public Sub A_project_with_a_plan_reopens_with_the_plan_from_its_asr_file()
         Dim file = Path.Combine(dir, "plan.atf")
         w.Run(Sub()
@@ -208,6 +224,37 @@ Public Class MainWindowTests
         Assert.Equal(Now.Year, CInt(year))
         Assert.Equal("Edinburgh", place)
         Assert.Equal(55.95, lat_in_rad / one_degree, 2)
+    End Sub
+
+    <Fact>
+    Public Sub The_location_dialog_marks_an_empty_or_zero_latitude()
+        Dim colours As New List(Of Color)
+        w.Dialog = Function(f)
+                       Dim d = TryCast(f, latlong)
+                       If d Is Nothing Then Return False
+                       d.latdecbox.Text = "" : colours.Add(d.latdecbox.BackColor)
+                       d.latdecbox.Text = "0" : colours.Add(d.latdecbox.BackColor)
+                       d.longdecbox.Text = "0" : colours.Add(d.longdecbox.BackColor)
+                       MainWindow.Click(d.Button2)
+                       Return True
+                   End Function
+        w.Run(Sub() w.Main.MenuItem46.PerformClick())
+        Assert.Equal({Color.Orange, Color.Orange, Color.White}, colours)
+    End Sub
+
+    <Fact>
+    Public Sub The_location_dialog_carries_latitude_minutes_that_round_to_60_into_the_degree()
+        Dim shown As String = Nothing
+        w.Dialog = Function(f)
+                       Dim d = TryCast(f, latlong)
+                       If d Is Nothing Then Return False
+                       d.latdecbox.Text = "51.9999"
+                       shown = d.lat_deg.Value & ";" & d.lat_sec.Value
+                       MainWindow.Click(d.Button2)
+                       Return True
+                   End Function
+        w.Run(Sub() w.Main.MenuItem46.PerformClick())
+        Assert.Equal("52;0", shown)
     End Sub
 
     <Fact>
@@ -272,6 +319,16 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub The_report_names_local_time_when_local_time_is_used()
+        Dim text As String = Nothing
+        w.Run(Sub()
+                  w.Main.ult.PerformClick()
+                  text = CStr(w.Call_("compile_text"))
+              End Sub)
+        Assert.Contains("Calculated for Local Time", text)
+    End Sub
+
+    <Fact>
     Public Sub Quit_with_unsaved_changes_asks_and_No_keeps_the_window_open()
         Dim open As Boolean
         w.Ui.Answer = Function(t) If(t.Contains("changes"), DialogResult.No, DialogResult.Yes)
@@ -309,6 +366,32 @@ Public Class MainWindowTests
         Assert.InRange(now.X, was.X + 59, was.X + 61)
         Assert.InRange(now.Y, was.Y + 29, was.Y + 31)
         Assert.True(changes)
+    End Sub
+
+    <Fact>
+    Public Sub Dragging_an_empty_spot_pans_by_the_drag()
+        Dim moved As Integer
+        w.Run(Sub()
+                  w.Main.vb_hsb.Value = 0
+                  w.Mouse("MouseDown", 20, 20)
+                  w.Mouse("MouseMove", 120, 20)
+                  w.Mouse("MouseUp", 120, 20)
+                  moved = w.Main.vb_hsb.Value
+              End Sub)
+        Assert.Equal(-100, moved)
+    End Sub
+
+    <Fact>
+    Public Sub Panning_past_the_end_of_the_bar_stops_there()
+        Dim v As Integer
+        w.Run(Sub()
+                  w.Main.vb_hsb.Value = w.Main.vb_hsb.Maximum
+                  w.Mouse("MouseDown", 120, 20)
+                  w.Mouse("MouseMove", 20, 20)
+                  w.Mouse("MouseUp", 20, 20)
+                  v = w.Main.vb_hsb.Value
+              End Sub)
+        Assert.Equal(w.Main.vb_hsb.Maximum, v)
     End Sub
 
     <Fact>
@@ -396,6 +479,31 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub A_same_length_edit_of_the_notes_marks_a_change()
+        Dim file = Path.Combine(dir, "notes.atf")
+        w.Run(Sub()
+                  w.Main.MenuItem38.PerformClick()
+                  notes_win.note_tb.Text = "dig here"
+                  w.Call_("save_file", file, CByte(0))
+                  notes_win.note_tb.Text = "dog here" : notes_win.note_tb.Modified = True   ' as typing leaves it
+                  notes_win.Close()
+              End Sub)
+        Assert.True(changes)
+    End Sub
+
+    <Fact>
+    Public Sub Notes_typed_then_saved_then_closed_mark_no_change()
+        Dim file = Path.Combine(dir, "notes2.atf")
+        w.Run(Sub()
+                  w.Main.MenuItem38.PerformClick()
+                  notes_win.note_tb.Text = "dig here" : notes_win.note_tb.Modified = True
+                  w.Call_("save_file", file, CByte(0))
+                  notes_win.Close()
+              End Sub)
+        Assert.False(changes)
+    End Sub
+
+    <Fact>
     Public Sub The_time_panel_steps_the_time_and_keeps_the_day_in_its_month()
         w.Run(Sub()
                   w.Main.hr_but.PerformClick()
@@ -438,6 +546,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Zoom_Window_with_no_width_keeps_the_zoom()
+        Dim zoom As Single
+        w.Run(Sub()
+                  w.Main.pzm.PerformClick()
+                  w.Mouse("MouseDown", 150, 150)
+                  w.Mouse("MouseMove", 150, 300)
+                  w.Mouse("MouseDown", 150, 300)
+                  zoom = bit_zoom
+              End Sub)
+        Assert.Equal(0.75F, zoom)
+    End Sub
+
+    <Fact>
     Public Sub Restore_View_goes_back_to_the_stored_zoom_and_position()
         Dim stored As String = Nothing, restored As String = Nothing
         w.Run(Sub()
@@ -451,6 +572,37 @@ Public Class MainWindowTests
               End Sub)
         Assert.Equal("0.75;250", stored)
         Assert.Equal(stored, restored)
+    End Sub
+
+    <Fact>
+    Public Sub The_data_window_with_no_objects_closes_the_object_rows()
+        Dim first As String = Nothing, last As String = Nothing
+        w.Run(Sub()
+                  Try
+                      w.Main.sdw.PerformClick()
+                      first = w.Main.tv.Nodes(4).Nodes(1).Text
+                      last = w.Main.tv.Nodes(4).Nodes(13).Text
+                  Finally
+                      data_win = False
+                  End Try
+              End Sub)
+        Assert.Equal("No reference objects defined", first)
+        Assert.Equal(">", last)
+    End Sub
+
+    <Fact>
+    Public Sub An_unlocked_compass_without_its_picture_still_draws()
+        Dim was = nsew_image
+        Try
+            w.Run(Sub()
+                      nsew_image = Nothing    ' as an unreadable or oversized nsew.gif leaves it
+                      compass = True
+                      w.Main.lctt.PerformClick()
+                  End Sub)
+        Finally
+            nsew_image = was
+            compass_lock = True
+        End Try
     End Sub
 
     <Fact>
