@@ -97,6 +97,59 @@ Public Class IoJobTests
         Assert.Equal(before, map_summary())
     End Sub
 
+    <Fact>
+    Public Sub Lwpolyline_arcs_keep_the_straight_segments_beside_them()
+        Dim kinds = Function(pairs() As String)
+                        Dim p As String = temp_file(".dxf")
+                        write_dxf(p, ent("LWPOLYLINE", "TREES", "AcDbPolyline", pairs))
+                        load_map(p)
+                        Return String.Join(",", Enumerable.Range(0, lipoo_total).Select(Function(i) lipkode(i)))
+                    End Function
+        ' Open: an arc from (0,0) to (10,0), then straight to (20,0), whose bulge has no next vertex.
+        Assert.Equal("77,29", kinds({"90", "3", "70", "0", "10", "0", "20", "0", "42", "1", "10", "10", "20", "0", "10", "20", "20", "0", "42", "0.5"}))
+        ' Closed, with its last vertex after the arc: the edge back to the first vertex.
+        Assert.Equal("29,77,29", kinds({"90", "3", "70", "1", "10", "0", "20", "0", "10", "10", "20", "0", "42", "0.5", "10", "20", "20", "10"}))
+    End Sub
+
+    <Fact>
+    Public Sub Ellipse_missing_a_code_keeps_the_insert_after_it()
+        Dim p As String = temp_file(".dxf")
+        Dim l As New List(Of String) From {"0", "SECTION", "2", "HEADER", "9", "$ACADVER", "1", "AC1015", "0", "ENDSEC",
+            "0", "SECTION", "2", "TABLES", "0", "TABLE", "2", "LAYER",
+            "0", "LAYER", "100", "AcDbSymbolTableRecord", "100", "AcDbLayerTableRecord", "2", "TREES", "70", "0", "62", "3",
+            "0", "ENDTAB", "0", "ENDSEC", "0", "SECTION", "2", "BLOCKS",
+            "0", "BLOCK", "100", "AcDbEntity", "8", "TREES", "100", "AcDbBlockBegin", "2", "SYM", "70", "0", "10", "0", "20", "0", "30", "0"}
+        l.AddRange(ent("LINE", "TREES", "AcDbLine", "10", "0", "20", "0", "30", "0", "11", "4", "21", "0", "31", "0"))
+        l.AddRange({"0", "ENDBLK", "100", "AcDbEntity", "8", "TREES", "100", "AcDbBlockEnd", "0", "ENDSEC", "0", "SECTION", "2", "ENTITIES"})
+        ' No ratio (40).
+        l.AddRange(ent("ELLIPSE", "TREES", "AcDbEllipse", "10", "5", "20", "5", "30", "0", "11", "3", "21", "0", "31", "0", "41", "0", "42", "6.283185307179586"))
+        l.AddRange(ent("INSERT", "TREES", "AcDbBlockReference", "2", "SYM", "10", "20", "20", "20", "30", "0"))
+        l.AddRange({"0", "ENDSEC", "0", "EOF"})
+        File.WriteAllLines(p, l)
+        load_map(p)
+        Assert.Equal("5,20", String.Join(",", Enumerable.Range(0, lipoo_total).Select(Function(i) lipkode(i))))
+    End Sub
+
+    <Fact>
+    Public Sub A_refused_r12_dxf_is_left_free()
+        Dim p As String = temp_file(".dxf")
+        File.WriteAllLines(p, {"0", "SECTION", "2", "HEADER", "9", "$ACADVER", "1", "AC1009", "0", "ENDSEC", "0", "EOF"})
+        Dim ok As Boolean = True
+        Dim u As New UiDriver()
+        u.Run(Sub() ok = CBool(call_private(New dxf_form(), "load_dxf_filee", p)))
+        Assert.False(ok)
+        Using s As New FileStream(p, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Mtext_with_two_single_percent_signs_keeps_its_text()
+        Dim p As String = temp_file(".dxf")
+        write_dxf(p, ent("MTEXT", "NAMES", "AcDbMText", "10", "0", "20", "0", "30", "0", "40", "1", "41", "10", "71", "1", "1", "50% of 20% done"))
+        load_map(p)
+        Assert.Equal({"50 of 20 done"}, lipod_texti.Take(lipoo_text_total))
+    End Sub
+
     Private Shared Sub add_field(nam As String, typ As Short)
         chk_field_array(5, False, fields_count)
         preset_blank_fields(fields_count)

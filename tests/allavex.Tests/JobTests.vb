@@ -111,6 +111,87 @@ Public Class JobTests
         Assert.True(lipoo_total > 10)
         Assert.Contains(nlayers.Take(total_nlayers), Function(n) n = Clayer_layername(1).ToUpper() & "_A")
     End Sub
+
+    <Fact>
+    Public Sub Cad_export_script_plines_take_one_width_answer_and_structure_shadows_keep_their_layer()
+        Try
+            with_dialog(Function()
+                            demo_site()
+                            show_structure_shadow_line = True
+                            Return New cad_export()
+                        End Function,
+                        Sub(c)
+                            c.mult_cat_cb.Checked = True
+                            click(c.Button10) : click(c.bs_but)
+                        End Sub)
+        Finally
+            show_structure_shadow_line = False
+        End Try
+        Dim lines = File.ReadAllLines(get_default_autocad_script_path())
+        Dim plines = Enumerable.Range(0, lines.Length).Where(Function(k) lines(k) = "pline").ToList()
+        ' The first is the structure shadow, on the layer set last before it, not a tree's category layer.
+        Dim set_at = Enumerable.Range(0, plines(0)).Last(Function(k) lines(k) = "-layer" And lines(k + 1) = "set")
+        Assert.Equal(Clayer_layername(15), lines(set_at + 2))
+        ' Each takes its first point, then "w 0 0" once, then its other points.
+        For Each k In plines
+            Assert.Equal("w", lines(k + 2))
+            Assert.Equal(1, lines.Skip(k + 1).TakeWhile(Function(l) l <> "c").Count(Function(l) l = "w"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Cad_export_dxf_gives_target_and_structure_layers_no_category_and_tree_labels_the_tree_text_height()
+        Try
+            with_dialog(Function()
+                            demo_site()
+                            size_tree_textt = 2 : size_target_text = 5
+                            Return New cad_export()
+                        End Function,
+                        Sub(c)
+                            c.mult_cat_cb.Checked = True : c.use_mtext_cb.Checked = True
+                            click(c.Button2) : click(c.Button11)
+                        End Sub)
+        Finally
+            size_tree_textt = 1 : size_target_text = 1
+        End Try
+        Dim p = File.ReadAllLines(get_default_autocad_dxf_path()).Select(Function(l) l.Trim()).ToArray()
+        Dim codes = Enumerable.Range(0, p.Length \ 2).Select(Function(j) 2 * j).ToList()
+        ' The value of the first group of code c in the entity whose type is at line k.
+        Dim group = Function(k As Integer, c As String) p(codes.First(Function(j) j > k And p(j) = c) + 1)
+        Dim lays = codes.Where(Function(j) p(j) = "8").Select(Function(j) p(j + 1)).Distinct().ToList()
+        Dim own = {2, 3, 11, 12, 13, 14, 15}.Select(Function(n) Clayer_layername(n)).ToList()
+        Assert.Contains(Clayer_layername(15), lays)
+        Assert.DoesNotContain(lays, Function(l) own.Any(Function(o) l.StartsWith(o & "_")))
+        Dim heights = codes.Where(Function(j) p(j) = "0" AndAlso p(j + 1) = "MTEXT" AndAlso group(j + 1, "8").StartsWith(Clayer_layername(6))).
+            Select(Function(j) group(j + 1, "40")).ToList()
+        Assert.NotEmpty(heights)
+        Assert.All(heights, Sub(h) Assert.Equal(CStr(2 * map_units_factor), h))
+    End Sub
+
+    <Fact>
+    Public Sub Cad_export_dxf_on_one_layer_with_category_colours_and_no_categories_writes_no_false_colour()
+        Dim ci As Integer = -1, keep As String = ""
+        Try
+            with_dialog(Function()
+                            demo_site()
+                            ci = get_field_index_from_name(name_cat) : keep = fields_controldata1(ci)
+                            fields_controldata1(ci) = ""
+                            use_cat_trueLine_cols = True
+                            Return New cad_export()
+                        End Function,
+                        Sub(c)
+                            c.sing_cat_cb.Checked = True
+                            c.layname_tb.Text = "ALL"
+                            click(c.Button2) : click(c.Button11)
+                        End Sub)
+        Finally
+            CAD_install_layerz = -2 : CAD_use_mcat = True : lay_sing_text = "" : use_cat_trueLine_cols = False
+            If ci >= 0 Then fields_controldata1(ci) = keep
+        End Try
+        Dim p = File.ReadAllLines(get_default_autocad_dxf_path())
+        Assert.Contains("ALL", p)
+        Assert.DoesNotContain("False", p)
+    End Sub
 #End Region
 
 #Region " imports "
@@ -861,6 +942,44 @@ Public Class JobTests
         ' Leaving the form with the erased map unsaved tells the main window of the change.
         Assert.Contains(msgs, Function(m) m.Contains("changes to the System Map"))
         Assert.True(changez_map)
+    End Sub
+
+    <Fact>
+    Public Sub Discarding_a_changed_map_for_a_failed_open_or_an_unload_asks_once_each()
+        Dim p As String = temp_file(".dxf"), bad As String = temp_file(".dxf")
+        write_full_dxf(p)
+        File.WriteAllLines(bad, {"0", "EOF"})
+        changez_map = False
+        Dim msgs = with_map_form(Sub(d)
+                                     answer_files(d.ofd, p, main_form().sfd, temp_file(".axm"))
+                                     click(d.Button6)
+                                     click(d.Button10)                       ' erase the text: a change
+                                     answer_files(d.ofd, bad)
+                                     click(d.Button6)                        ' asks, then the open fails
+                                     answer_files(d.ofd, p, main_form().sfd, temp_file(".axm"))
+                                     click(d.Button6)
+                                     click(d.Button10)
+                                     click(d.UnloadMapToolStripMenuItem)     ' asks
+                                 End Sub)
+        ' Neither the next open nor the closing asks again.
+        Assert.Equal(2, msgs.Where(Function(m) m.Contains("changes to the System Map")).Count())
+        Assert.False(changez_map)
+    End Sub
+
+    <Fact>
+    Public Sub A_failed_map_load_keeps_the_dxf_save_name()
+        Dim p As String = temp_file(".dxf"), junk As String = temp_file(".axm")
+        write_full_dxf(p)
+        File.WriteAllText(junk, "junk")
+        Dim kept As String = ""
+        with_map_form(Sub(d)
+                          answer_files(d.ofd, p, main_form().sfd, temp_file(".axm"))
+                          click(d.Button6)
+                          answer_files(main_form().ofd, junk)
+                          click(d.Button5)
+                          kept = CStr(fld(d, "loaded_dxf_pathh"))
+                      End Sub)
+        Assert.Equal(p, kept)
     End Sub
     ' A shape file set (.shp, .shx, .dbf) of the given type: polylines or polygons given as x,y
     ' lists, or points.
