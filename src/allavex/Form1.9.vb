@@ -29,7 +29,7 @@ Namespace allavex
             If nlayers_stata(liplayy(gp_mint)) = False Then do_entity = False : Exit Function '>>>
             ' Reset here because the ellipse branch sets dspar_pen.Width from the ring thickness.
             dspar_pen.Width = 1.0!
-            If lipkode(gp_mint) = 44 Then 'lwpolyline
+            If lipkode(gp_mint) = 44 Then 'spline
 
                 ' The slot at lipodixx holds the vertex count in row 0 and a closed flag in row 1
                 ' (1 means closed). Vertices follow from the next slot.
