@@ -195,7 +195,7 @@ Namespace allavex
                                 If local_vertex_count > 1 Then this_flag = True
                                 clr_flags()
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         For doing_count = 0 To local_vertex_count - 2
 
                                             x1 = xy_stak(doing_count)
@@ -267,7 +267,7 @@ Namespace allavex
                                 ' both round to 2.000.
                                 If Math.Round(x1, 3) = Math.Round(x2, 3) And Math.Round(y1, 3) = Math.Round(y2, 3) And Math.Round(z1, 3) = Math.Round(z2, 3) Then this_flag = False
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
 
                                         ' Records are written at index lipoo_total. lipoka holds
                                         ' the kind, layer and block id; lipodixx holds the index
@@ -416,7 +416,7 @@ Namespace allavex
                                     Next
                                     local_vertex_count = keep_count
                                     If local_vertex_count > 1 Then
-                                        If check_entity_processing_permitted(block_idd) = False Then
+                                        If check_entity_processing_refused(block_idd) = False Then
 
                                             ' will mutate into an arc
                                             If local_vertex_count = 2 And xy_dah_stak(0) = 1 And xy_dah_stak(1) = 1 And this_place = True Then
@@ -503,7 +503,7 @@ magictag1:
                                                     End If
 
                                                     If this_place = True Then
-                                                        If check_entity_processing_permitted(block_idd) = False Then
+                                                        If check_entity_processing_refused(block_idd) = False Then
                                                             x2 = xy_stak(0)
                                                             y2 = xy_stakz(0)
                                                             addanarc(x1, y1 * -1, x2, y2 * -1, az1)
@@ -518,7 +518,7 @@ magictag1:
                                                 ' starts at D, and D alone (iii = 1) writes no run.
                                                 If lmc = 1 Then
                                                     If iii <> 0 Then
-                                                        If check_entity_processing_permitted(block_idd) = False Then
+                                                        If check_entity_processing_refused(block_idd) = False Then
                                                             iii = iii + 1
                                                             chk_dxf_array("lip", 1000, 1, False)
                                                             lipoka(0, lipoo_total) = 29
@@ -539,7 +539,7 @@ magictag1:
                                                         End If
                                                     End If
 
-                                                    If check_entity_processing_permitted(block_idd) = False Then
+                                                    If check_entity_processing_refused(block_idd) = False Then
                                                         addanarc(x1, y1 * -1, x2, y2 * -1, az1)
                                                         bul = bul + 1
                                                     End If
@@ -652,7 +652,7 @@ allwritten:
                                 Next
                                 ' A spline needs at least two points.
                                 If local_vertex_count >= 2 Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
 
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipoka(0, lipoo_total) = 44
@@ -748,7 +748,7 @@ allwritten:
 
                                     ' Face edges are kind-20 segments with no resource list, so
                                     ' they carry no colour.
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipoka(0, lipoo_total) = 20
                                         lipoka(1, lipoo_total) = cur_layerr
@@ -860,7 +860,7 @@ allwritten:
                                     ' corner differs from the third.
                                     If Not (z1 = az1 And z2 = az2) Then this_flag = False
 
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipoka(0, lipoo_total) = 33
                                         lipoka(1, lipoo_total) = cur_layerr
@@ -987,7 +987,7 @@ allwritten:
                                     If az1 >= 990 Then
                                         If az3 > 355 Then
                                             ' skip writing an ellipse and write a circle instead.
-                                            If check_entity_processing_permitted(block_idd) = False Then
+                                            If check_entity_processing_refused(block_idd) = False Then
 
                                                 chk_dxf_array("lip", 1000, 1, False)
                                                 lipoka(0, lipoo_total) = 10
@@ -1143,7 +1143,7 @@ allwritten:
                                 If this_flag = False Then
                                     clr_flags()
                                 Else
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         x1_text = Trim(strip_mtext(x1_text))
                                         x1_text = replace_char_with_string(x1_text, "^", "/\")
                                         If entity_base_code = 42 Then
@@ -1244,7 +1244,7 @@ allwritten:
                                 Next
                                 clr_flags()
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         chk_dxf_array("lip", 1000, 1, False)
 
                                         lipodizz(lipoo_total) = -1
@@ -1298,7 +1298,7 @@ allwritten:
                                 If x2 = 0 Then this_flag = False
                                 clr_flags()
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipoka(0, lipoo_total) = 10
                                         lipoka(1, lipoo_total) = cur_layerr
@@ -1415,7 +1415,7 @@ allwritten:
                                             For block_no = 0 To cur_block_count - 1
                                                 If bti = cur_block(block_no) Then
 
-                                                    If check_entity_processing_permitted(block_idd) = False Then
+                                                    If check_entity_processing_refused(block_idd) = False Then
 
                                                         chk_dxf_array("lip", 1000, 1, False)
                                                         lipoka(0, lipoo_total) = 5
@@ -1543,7 +1543,7 @@ allwritten:
                                 Next
                                 clr_flags()
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
 
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipodizz(lipoo_total) = -1
@@ -1623,7 +1623,7 @@ allwritten:
                                 End If
                                 clr_flags()
                                 If this_flag = True Then
-                                    If check_entity_processing_permitted(block_idd) = False Then
+                                    If check_entity_processing_refused(block_idd) = False Then
 
                                         chk_dxf_array("lip", 1000, 1, False)
                                         lipoka(0, lipoo_total) = 77 'arc

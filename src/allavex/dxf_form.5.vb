@@ -281,9 +281,9 @@ Partial Public Class dxf_form
                         End If
                         clr_flags()
 
-                        ' Records are written only when check_entity_processing_permitted returns
+                        ' Records are written only when check_entity_processing_refused returns
                         ' False. The same test guards every handler below.
-                        If point_text AndAlso check_entity_processing_permitted(block_idd) = False Then
+                        If point_text AndAlso check_entity_processing_refused(block_idd) = False Then
 
 
                             For doing_count = 0 To lc_wv_count - 2
@@ -384,7 +384,7 @@ Partial Public Class dxf_form
                             point_text = False
                         End If
 
-                        If point_text AndAlso check_entity_processing_permitted(block_idd) = False Then
+                        If point_text AndAlso check_entity_processing_refused(block_idd) = False Then
 
 
                             lipoka(0, lipoo_total) = 20
@@ -546,7 +546,7 @@ Partial Public Class dxf_form
                             If lc_wv_count > 1 Then
 
 
-                                If check_entity_processing_permitted(block_idd) = False Then
+                                If check_entity_processing_refused(block_idd) = False Then
 
 
                                     ' Two vertices, both with bulge 1, on a closed outline become
@@ -669,7 +669,7 @@ Partial Public Class dxf_form
                                                 End If
 
                                                 If closed_flag = False Then Exit Do
-                                                If check_entity_processing_permitted(block_idd) Then Exit Do
+                                                If check_entity_processing_refused(block_idd) Then Exit Do
                                                 x2 = wv_x(0)
                                                 y2 = wv_y(0)
                                                 ' addanarc is given Y flipped back, since wv_y holds
@@ -685,7 +685,7 @@ Partial Public Class dxf_form
                                                 ' The run includes the arc's start vertex, so it has
                                                 ' one more point than the straight vertices counted.
                                                 If for_check Then
-                                                    If check_entity_processing_permitted(block_idd) = False Then
+                                                    If check_entity_processing_refused(block_idd) = False Then
                                                         for_check += 1
 
                                                         lipoka(0, lipoo_total) = 29
@@ -715,7 +715,7 @@ Partial Public Class dxf_form
                                                     End If
                                                 End If
 
-                                                If check_entity_processing_permitted(block_idd) = False Then
+                                                If check_entity_processing_refused(block_idd) = False Then
                                                     addanarc(x1, (y1 * -1), x2, (y2 * -1), az1)
                                                     arc_count += 1
                                                 End If
@@ -871,7 +871,7 @@ Partial Public Class dxf_form
                                 point_text = False
                             End If
 
-                            If check_entity_processing_permitted(block_idd) = False Then
+                            If check_entity_processing_refused(block_idd) = False Then
 
 
                                 lipoka(0, lipoo_total) = 20
@@ -998,7 +998,7 @@ Partial Public Class dxf_form
                                 point_text = False
                             End If
 
-                            If check_entity_processing_permitted(block_idd) = False Then
+                            If check_entity_processing_refused(block_idd) = False Then
 
 
                                 lipoka(0, lipoo_total) = 33
@@ -1151,7 +1151,7 @@ Partial Public Class dxf_form
                             ' 0.990 with a sweep above 355 degrees is stored as a circle (type 10)
                             ' of the major radius.
                             If az1 >= 990 AndAlso az3 > 355 Then
-                                If check_entity_processing_permitted(block_idd) = False Then
+                                If check_entity_processing_refused(block_idd) = False Then
                                     lipoka(0, lipoo_total) = 10
                                     lipoka(1, lipoo_total) = cur_layerr
                                     lipoka(2, lipoo_total) = block_idd
@@ -1233,7 +1233,7 @@ Partial Public Class dxf_form
                                 If pixel_x >= 360 Then pixel_x -= 360
                                 update_array(pixel_x)
 
-                                If arc_y_index > 1 AndAlso check_entity_processing_permitted(block_idd) = False Then
+                                If arc_y_index > 1 AndAlso check_entity_processing_refused(block_idd) = False Then
                                     for_check = 0
                                     ' The header slot is pushed with zeros and patched once the
                                     ' point count is known. The ellipse is stored with flag 0 even
@@ -1333,7 +1333,7 @@ Partial Public Class dxf_form
 
                         If point_text = False Then
                             clr_flags()
-                        ElseIf check_entity_processing_permitted(block_idd) = False Then
+                        ElseIf check_entity_processing_refused(block_idd) = False Then
 
                             x1_text = Trim(strip_mtext(x1_text))
 
@@ -1436,7 +1436,7 @@ Partial Public Class dxf_form
 
                         clr_flags()
                         If point_text Then
-                            If check_entity_processing_permitted(block_idd) = False Then
+                            If check_entity_processing_refused(block_idd) = False Then
 
                                 lipoka(0, lipoo_total) = 10
                                 lipoka(1, lipoo_total) = cur_layerr
@@ -1585,7 +1585,7 @@ Partial Public Class dxf_form
 
                                     If bti = tex_codes(tex_index) Then
 
-                                        If check_entity_processing_permitted(block_idd) Then Exit For
+                                        If check_entity_processing_refused(block_idd) Then Exit For
 
                                         lipoka(0, lipoo_total) = 5
                                         lipoka(1, lipoo_total) = cur_layerr
@@ -1730,7 +1730,7 @@ Partial Public Class dxf_form
 
                         clr_flags()
                         If point_text Then
-                            If check_entity_processing_permitted(block_idd) = False Then
+                            If check_entity_processing_refused(block_idd) = False Then
 
                                 lipodizz(lipoo_total) = -1
                                 resource_index = lipod_rz_stak_total
@@ -1826,7 +1826,7 @@ Partial Public Class dxf_form
 
                         clr_flags()
                         If point_text Then
-                            If check_entity_processing_permitted(block_idd) = False Then
+                            If check_entity_processing_refused(block_idd) = False Then
 
                                 ' Layout: (radius, 0), (start, end), (centre X, negated Y).
                                 lipoka(0, lipoo_total) = 77

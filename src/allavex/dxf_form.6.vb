@@ -18,7 +18,7 @@ Partial Public Class dxf_form
 
         Dim inc As Single = 5
 
-        If check_entity_processing_permitted(block_idd) Then Exit Sub
+        If check_entity_processing_refused(block_idd) Then Exit Sub
 
 
         ' This reserves a header slot at the current stack position. It is overwritten below with

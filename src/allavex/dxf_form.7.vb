@@ -334,7 +334,7 @@ gi:
     End Sub
 
 
-    Private Function check_entity_processing_permitted(hg As Short) As Boolean
+    Private Function check_entity_processing_refused(hg As Short) As Boolean
 
         ' True only for -2.
         Return (hg = -2)
