@@ -435,7 +435,7 @@ Partial Public Class Form1
 			' At most 19 points are kept. The check runs before adding, so the 20th pick is
 			' refused.
 			If xyz_pick_count + 1 > 19 Then
-				MsgBox("Exceeded the maximum of " & CStr(19) & " pick points to create an Area")
+				MsgBox("Exceeded the maximum of 19 pick points to create an Area")
 				Exit Sub
 			End If
 			chk_array("xyz_pick", 5, 1, False)

@@ -454,8 +454,8 @@ Public Class cad_export
                             sw.Write(xya_plot_array(1, t) & "," & xya_plot_array(2, t) & nl)
                             If t = 0 Then
                                 sw.Write("w" & nl)
-                                sw.Write(CStr(0) & nl)
-                                sw.Write(CStr(0) & nl)
+                                sw.Write("0" & nl)
+                                sw.Write("0" & nl)
                             End If
                             update_min_max(xya_plot_array(1, t), xya_plot_array(2, t))
                         Next
@@ -510,8 +510,8 @@ Public Class cad_export
                                         sw.Write(xya_plot_array(1, y) & "," & xya_plot_array(2, y) & nl)
                                         If y = 0 Then
                                             sw.Write("w" & nl)
-                                            sw.Write(CStr(0) & nl)
-                                            sw.Write(CStr(0) & nl)
+                                            sw.Write("0" & nl)
+                                            sw.Write("0" & nl)
                                         End If
                                         update_min_max(xya_plot_array(1, y), xya_plot_array(2, y))
                                     Next
@@ -557,8 +557,8 @@ Public Class cad_export
                                         sw.Write(xya_plot_array(1, y) & "," & xya_plot_array(2, y) & nl)
                                         If y = 0 Then
                                             sw.Write("w" & nl)
-                                            sw.Write(CStr(0) & nl)
-                                            sw.Write(CStr(0) & nl)
+                                            sw.Write("0" & nl)
+                                            sw.Write("0" & nl)
                                         End If
                                         update_min_max(xya_plot_array(1, y), xya_plot_array(2, y))
                                     Next
@@ -601,8 +601,8 @@ Public Class cad_export
                                         sw.Write(xya_plot_array(1, y) & "," & xya_plot_array(2, y) & nl)
                                         If y = 0 Then
                                             sw.Write("w" & nl)
-                                            sw.Write(CStr(0) & nl)
-                                            sw.Write(CStr(0) & nl)
+                                            sw.Write("0" & nl)
+                                            sw.Write("0" & nl)
                                         End If
                                         update_min_max(xya_plot_array(1, y), xya_plot_array(2, y))
                                     Next
@@ -692,8 +692,8 @@ Public Class cad_export
                                 sw.Write(xya_plot_array(1, ww) & "," & xya_plot_array(2, ww) & nl)
                                 If ww = 0 Then
                                     sw.Write("w" & nl)
-                                    sw.Write(CStr(0) & nl)
-                                    sw.Write(CStr(0) & nl)
+                                    sw.Write("0" & nl)
+                                    sw.Write("0" & nl)
                                 End If
                                 update_min_max(xya_plot_array(1, ww), xya_plot_array(2, ww))
                             Next
@@ -731,7 +731,7 @@ Public Class cad_export
                                 sw.Write("j" & nl)
                                 sw.Write("tl" & nl)
                                 sw.Write("w" & nl)
-                                sw.Write(CStr(0) & nl)
+                                sw.Write("0" & nl)
                                 sw.Write(tagy & nl)
                                 sw.Write(nl) 'blank end
                             Else
@@ -774,13 +774,13 @@ Public Class cad_export
                         ' outside diameter is 1.5 map units, followed by the centre. The empty
                         ' line ends the command, which otherwise keeps asking for more centres.
                         sw.Write("donut" & nl)
-                        sw.Write(CStr(0) & nl)
+                        sw.Write("0" & nl)
                         sw.Write(CStr(1.5 * map_units_factor) & nl)
-                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & CStr(0) & nl)
+                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & "0" & nl)
                         sw.Write(nl)
 
                         sw.Write("circle" & nl)
-                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & CStr(0) & nl)
+                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & "0" & nl)
                         sw.Write("d" & nl)
                         ' The d answer makes the circle take a diameter, here 3 map units.
                         sw.Write(3 * map_units_factor & nl)
@@ -804,7 +804,7 @@ Public Class cad_export
                                 sw.Write("j" & nl)
                                 sw.Write("tl" & nl)
                                 sw.Write("w" & nl)
-                                sw.Write(CStr(0) & nl)
+                                sw.Write("0" & nl)
                                 sw.Write(tagy & nl)
                                 sw.Write(nl) 'blank end
                             Else
@@ -876,8 +876,8 @@ Public Class cad_export
                             sw.Write(xya_plot_array(1, vc) & "," & xya_plot_array(2, vc) & nl)
                             If vc = 0 Then
                                 sw.Write("w" & nl)
-                                sw.Write(CStr(0) & nl)
-                                sw.Write(CStr(0) & nl)
+                                sw.Write("0" & nl)
+                                sw.Write("0" & nl)
                             End If
                             update_min_max(xya_plot_array(1, vc), xya_plot_array(2, vc))
                         Next
@@ -912,7 +912,7 @@ Public Class cad_export
                             sw.Write("j" & nl)
                             sw.Write("tl" & nl)
                             sw.Write("w" & nl)
-                            sw.Write(CStr(0) & nl)
+                            sw.Write("0" & nl)
                             sw.Write(tagy & nl)
                             sw.Write(nl) 'blank end
                         Else
@@ -938,7 +938,7 @@ Public Class cad_export
                             If show_tree_sym_fill = True Then
                                 process_set_laya_for_poss_cata(4, use_cat_sym_fill_colors)
                                 sw.Write("donut" & nl)
-                                sw.Write(CStr(0) & nl)
+                                sw.Write("0" & nl)
                                 ' The filled dot and the ring both use size_tree_symb as their
                                 ' diameter, so the ring outlines the dot.
                                 sw.Write(CStr(size_tree_symb * map_units_factor) & nl)
@@ -1009,7 +1009,7 @@ Public Class cad_export
                                     sw.Write("j" & nl)
                                     sw.Write("tl" & nl)
                                     sw.Write("w" & nl)
-                                    sw.Write(CStr(0) & nl)
+                                    sw.Write("0" & nl)
                                     sw.Write(ta & nl)
                                     sw.Write(nl) 'blank end
                                 Else
@@ -2164,7 +2164,7 @@ Public Class cad_export
         chunk += "20" & nl
         chunk += CStr(yi) & nl
         chunk += "30" & nl
-        chunk += CStr(0) & nl
+        chunk += "0" & nl
         chunk += "40" & nl
         chunk += CStr(tsize) & nl
         ' The reference width (group 41) is estimated as 0.75 of the height per character: 8
@@ -2210,7 +2210,7 @@ Public Class cad_export
         chunk += "20" & nl
         chunk += CStr(yi) & nl
         chunk += "30" & nl
-        chunk += CStr(0) & nl
+        chunk += "0" & nl
         chunk += "40" & nl
         chunk += CStr(tsize) & nl
         chunk += ("1" & nl)
@@ -2345,7 +2345,7 @@ Public Class cad_export
         chunk += "97" & nl
         chunk += "1" & nl
         chunk += "330" & nl
-        chunk += CStr(0) & nl
+        chunk += "0" & nl
         ' Hatch style 0 is normal and pattern type 1 is predefined, with one seed point at the
         ' origin.
         chunk += "75" & nl

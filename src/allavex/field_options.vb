@@ -600,7 +600,7 @@ Public Class field_options
             cat_list_ccii(cat_lb.SelectedIndex) = CInt(cci_lab.Text)
             ' Stored as the ARGB integer, e.g. opaque red gives -65536. An opaque colour is never
             ' 0, so the category will then show its index.
-            cat_list_colrs(cat_lb.SelectedIndex) = CInt(col_lab.BackColor.ToArgb().ToString())
+            cat_list_colrs(cat_lb.SelectedIndex) = col_lab.BackColor.ToArgb()
         End If
         cc.Dispose()
     End Sub
