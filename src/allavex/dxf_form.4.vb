@@ -960,8 +960,8 @@ allwritten:
                                     ' once by 360: for 41 = 4.712 and 42 = 1.571 the sweep is
                                     ' -180, which becomes 180.
                                     az3 = az3 - az2 ' Generate included angle
-                                    az2 = az2 / 0.017453292519943295
-                                    az3 = az3 / 0.017453292519943295
+                                    az2 = az2 / one_degree
+                                    az3 = az3 / one_degree
 
                                     If az2 < 0 Then az2 = az2 + 360
                                     If az3 < 0 Then az3 = az3 + 360

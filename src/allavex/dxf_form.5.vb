@@ -1126,8 +1126,8 @@ Partial Public Class dxf_form
                             ' brought above zero. Example: 41 = 0 and 42 = π/2 give start 0 and
                             ' sweep 90.
                             az3 -= az2
-                            az2 /= 0.017453292519943295
-                            az3 /= 0.017453292519943295
+                            az2 /= one_degree
+                            az3 /= one_degree
 
                             If az2 < 0 Then
                                 az2 += 360

@@ -7,12 +7,12 @@ Partial Public Class dxf_form
     Private Sub convert_dxf_end()
     End Sub
     ''' <summary>
-    ''' The angle is in degrees and 0.0174532925... is pi/180. An angle of 90 with length 2 gives
+    ''' The angle is in degrees and one_degree is pi/180. An angle of 90 with length 2 gives
     ''' px1 = 2 and py1 ≈ 0.
     ''' </summary>
     Private Sub get_xy_pos(angle As Double, length As Double)
-        px1 = Math.Sin(angle * 0.017453292519943295) * length
-        py1 = Math.Cos(angle * 0.017453292519943295) * length
+        px1 = Math.Sin(angle * one_degree) * length
+        py1 = Math.Cos(angle * one_degree) * length
     End Sub
     Private Sub convert_arc_into_polyline(ByVal cx As Double, ByVal cy As Double, ByVal crad As Double, ByVal cstart As Double, ByVal cend As Double)
 
