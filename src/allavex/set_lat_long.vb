@@ -293,15 +293,10 @@ L0:
             rb_east.Checked = False
             rb_west.Checked = True
         End If
-        long_deg.Value = get_deg(Math.Abs(cas1_single * (Math.PI / 180)))
-        cas1_single = get_min(cas1_single * (Math.PI / 180))
-        ' A value that rounds to 60 minutes carries into the degree. For example, 10.9999 becomes
-        ' 11 degrees 0 minutes.
-        If cas1_single = 60 Then
-            long_deg.Value = long_deg.Value + 1
-            cas1_single = 0
-        End If
-        long_sec.Value = cas1_single
+        ' Degrees and minutes both come from the value rounded to whole minutes, so 10.9999 and 11
+        ' both give 11 degrees 0 minutes.
+        long_deg.Value = Fix(Math.Round(Math.Abs(cas1_single) * 60) / 60)
+        long_sec.Value = Math.Round(Math.Abs(cas1_single) * 60) Mod 60
     End Sub
 
 
