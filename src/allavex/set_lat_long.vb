@@ -265,10 +265,15 @@ L0:
     End Sub
     Private Sub update_lat_degmin()
         cas1_single = latdecbox.Text
-        ' Degrees and minutes both come from the value rounded to whole minutes, so 51.9999 and 52
-        ' both give 52 degrees 0 minutes. lat_deg holds the sign.
-        lat_deg.Value = Fix(Math.Round(cas1_single * 60) / 60)
-        lat_sec.Value = Math.Abs(Math.Round(cas1_single * 60)) Mod 60
+        ' Minutes that round to 60 carry into the degree, away from zero because lat_deg holds the
+        ' sign. For example, 51.9999 becomes 52 degrees 0 minutes.
+        If get_min(cas1_single * (Math.PI / 180)) = 60 Then
+            lat_deg.Value = get_deg(cas1_single * (Math.PI / 180)) + Math.Sign(cas1_single)
+            lat_sec.Value = 0
+        Else
+            lat_deg.Value = get_deg(cas1_single * (Math.PI / 180))
+            lat_sec.Value = get_min(cas1_single * (Math.PI / 180))
+        End If
     End Sub
     ''' <summary>
     ''' Takes radians and returns the minutes part of the absolute angle, rounded. The sign is
@@ -293,10 +298,15 @@ L0:
             rb_east.Checked = False
             rb_west.Checked = True
         End If
-        ' Degrees and minutes both come from the value rounded to whole minutes, so 10.9999 and 11
-        ' both give 11 degrees 0 minutes.
-        long_deg.Value = Fix(Math.Round(Math.Abs(cas1_single) * 60) / 60)
-        long_sec.Value = Math.Round(Math.Abs(cas1_single) * 60) Mod 60
+        long_deg.Value = get_deg(Math.Abs(cas1_single * (Math.PI / 180)))
+        cas1_single = get_min(cas1_single * (Math.PI / 180))
+        ' A value that rounds to 60 minutes carries into the degree. For example, 10.9999 becomes
+        ' 11 degrees 0 minutes.
+        If cas1_single = 60 Then
+            long_deg.Value = long_deg.Value + 1
+            cas1_single = 0
+        End If
+        long_sec.Value = cas1_single
     End Sub
 
 

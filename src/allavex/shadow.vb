@@ -308,8 +308,9 @@ Module shadow
     '--------------------------------------------------------------------
     Friend Function get_deg(ByVal tummy As Single) As Short
 
-        ' Divides by Rad1 and truncates toward zero, so -2.7 becomes -2, not -3.
-        get_deg = Fix(tummy / Rad1)
+        ' Divides by Rad1 and truncates toward zero, so -2.7 becomes -2, not -3. The quotient is
+        ' taken as a Single first, as get_min takes it, so a whole degree such as 52 is not cut to 51.
+        get_deg = Fix(CSng(tummy / Rad1))
         Exit Function
     End Function
     '--------------------------------------------------------------------
