@@ -97,8 +97,8 @@ Partial Public Class Form1
 
             ' animit runs on the UI thread, so this is where clicks on the stop, direction and
             ' menu buttons are handled during an animation. Without it those clicks would wait
-            ' for the end of the step in animit. When the form is minimized or the map
-            ' is 30 pixels or smaller in either direction, this line is not reached.
+            ' for the end of the step in animit. When the form is minimized or the map is 30
+            ' pixels or smaller in either direction, this line is not reached.
             Application.DoEvents()
 
             'DRAW SHADOW
@@ -538,8 +538,8 @@ Partial Public Class Form1
     End Sub
     Private Sub animit()
         ' Only a value of 0 ends the loop, and it is set by Button30, Button41 or Button38 while
-        ' DoEvents runs inside dspar_ANIM or this loop. A negative value steps backward and a positive value
-        ' steps forward.
+        ' DoEvents runs inside dspar_ANIM or this loop. A negative value steps backward and a
+        ' positive value steps forward.
         While anim_runningg <> 0
             If calc_alt_and_lan_check_sm2(True, time_is_local, cmin, cday, cmonth) = True Then
                 set_to_reload_drawstak_display(True, True, False)

@@ -776,11 +776,11 @@ Public Class cad_export
                         sw.Write("donut" & nl)
                         sw.Write("0" & nl)
                         sw.Write(CStr(1.5 * map_units_factor) & nl)
-                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & "0" & nl)
+                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & ",0" & nl)
                         sw.Write(nl)
 
                         sw.Write("circle" & nl)
-                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & "," & "0" & nl)
+                        sw.Write(pt_pozz(0, i) & "," & pt_pozz(1, i) & ",0" & nl)
                         sw.Write("d" & nl)
                         ' The d answer makes the circle take a diameter, here 3 map units.
                         sw.Write(3 * map_units_factor & nl)
