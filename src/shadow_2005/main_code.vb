@@ -1306,8 +1306,6 @@ skapper:
                 ' Shadow lengths are capped at 100,000 mm. If capping leaves the crown-base shadow
                 ' longer than the top one, it is set 1000 mm short of it.
                 If shad_thgt > 100000 Then shad_thgt = 100000
-                shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
-                If shad_shgt > 100000 Then shad_shgt = 100000
                 If shad_shgt > shad_thgt Then shad_shgt = shad_thgt - 1000
                 tree_stem_y = Math.Cos(adegrees) * shad_shgt
                 tree_stem_x = Math.Sin(adegrees) * shad_shgt
@@ -1412,8 +1410,6 @@ skapper:
             shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
             If shad_shgt <= 100000 Then
                 If shad_thgt > 100000 Then shad_thgt = 100000
-                shad_shgt = c_hgt_dim / Math.Tan(alt_in_rad)
-                If shad_shgt > 100000 Then shad_shgt = 100000
                 If shad_shgt > shad_thgt Then shad_shgt = shad_thgt - 1000
                 tree_stem_y = Math.Cos(adegrees) * shad_shgt
                 tree_stem_x = Math.Sin(adegrees) * shad_shgt
