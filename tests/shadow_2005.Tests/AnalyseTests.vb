@@ -152,23 +152,13 @@ Public Class AnalyseTests
                          Invoke(f, "add_point")
                          areas_poz(current_area - 1, 0, 0) = CShort(trees_xpos(current_tree))
                          areas_poz(current_area - 1, 0, 1) = CShort(trees_ypos(current_tree) - 40)
+                         ' As drawing a tree with a crown base over 10 m in a low sun leaves it: the scan
+                         ' works out its own.
+                         shad_shgt = 150000
                          w.MenuItem16.PerformClick()
                          Assert.Equal(100, Scanned(w, 5, 20, 720))
                          Assert.Contains("POINT (New Point)", w.atb.Text)
                          Assert.False(w.dfyg.Enabled)
-                     End Sub, False)
-    End Sub
-
-    <Fact>
-    Public Sub Point_scan_is_not_spoilt_by_a_long_crown_base_shadow_left_by_the_drawing()
-        WithAnalyser(Sub(f, w)
-                         Invoke(f, "add_point")
-                         areas_poz(current_area - 1, 0, 0) = CShort(trees_xpos(current_tree))
-                         areas_poz(current_area - 1, 0, 1) = CShort(trees_ypos(current_tree) - 40)
-                         ' as drawing a tree with a crown base over 10 m in a low sun leaves it
-                         shad_shgt = 150000
-                         w.MenuItem16.PerformClick()
-                         Assert.Equal(100, Scanned(w, 5, 20, 720))
                      End Sub, False)
     End Sub
 

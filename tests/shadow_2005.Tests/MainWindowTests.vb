@@ -227,33 +227,22 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub The_location_dialog_marks_an_empty_or_zero_latitude()
+    Public Sub The_location_dialog_marks_an_empty_or_zero_latitude_and_carries_minutes_of_60()
         Dim colours As New List(Of Color)
+        Dim shown As String = Nothing
         w.Dialog = Function(f)
                        Dim d = TryCast(f, latlong)
                        If d Is Nothing Then Return False
                        d.latdecbox.Text = "" : colours.Add(d.latdecbox.BackColor)
                        d.latdecbox.Text = "0" : colours.Add(d.latdecbox.BackColor)
                        d.longdecbox.Text = "0" : colours.Add(d.longdecbox.BackColor)
-                       MainWindow.Click(d.Button2)
-                       Return True
-                   End Function
-        w.Run(Sub() w.Main.MenuItem46.PerformClick())
-        Assert.Equal({Color.Orange, Color.Orange, Color.White}, colours)
-    End Sub
-
-    <Fact>
-    Public Sub The_location_dialog_carries_latitude_minutes_that_round_to_60_into_the_degree()
-        Dim shown As String = Nothing
-        w.Dialog = Function(f)
-                       Dim d = TryCast(f, latlong)
-                       If d Is Nothing Then Return False
                        d.latdecbox.Text = "51.9999"
                        shown = d.lat_deg.Value & ";" & d.lat_sec.Value
                        MainWindow.Click(d.Button2)
                        Return True
                    End Function
         w.Run(Sub() w.Main.MenuItem46.PerformClick())
+        Assert.Equal({Color.Orange, Color.Orange, Color.White}, colours)
         Assert.Equal("52;0", shown)
     End Sub
 
