@@ -220,7 +220,7 @@ Partial Public Class Form1
             Dim upper As String = ""
             If map_mode = 1983 Or map_mode = 1984 Then
                 upper = remove_xyzz(data(current_index))
-                upper = remove_any_clear_on_copy(data(current_index))
+                upper = remove_any_clear_on_copy(upper)
             End If
             Call add_anew_row(upper)
 

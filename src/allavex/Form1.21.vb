@@ -276,8 +276,8 @@ Partial Public Class Form1
         Dim tp As String
         If current_index < 0 Then Exit Sub
         tp = remove_xyzz(data(current_index))
-        ' The copy leaves out clear-on-copy fields and is appended as a new row.
-        tp = remove_any_clear_on_copy(data(current_index))
+        ' The copy leaves out the position and clear-on-copy fields and is appended as a new row.
+        tp = remove_any_clear_on_copy(tp)
         add_anew_row(tp)
         changez_database = True
         edit_changes_mada = True

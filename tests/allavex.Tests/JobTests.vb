@@ -666,6 +666,23 @@ Public Class JobTests
         Assert.StartsWith("SVD#t~", data(0))
         Assert.DoesNotContain("SVD#", data(1))
     End Sub
+
+    <Fact>
+    Public Sub Copy_button_appends_the_selected_row_without_its_position()
+        Dim before As String = ""
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   Dim f As Form1 = demo_site()
+                   current_index = 1
+                   unpack_data_linea(data(1))
+                   before = unpack_svr_xyz
+                   click(f.Button35)
+               End Sub)
+        Assert.NotEqual("", before)
+        Assert.Equal(5, data_count)
+        Assert.Equal(field_of(1, "name"), field_of(4, "name"))
+        Assert.Equal("0|", unpack_svr_mtypa & "|" & unpack_svr_xyz)
+    End Sub
     <Fact>
     Public Sub Notes_keep_two_lines_in_one_stored_line_and_colour_the_note_button()
         Dim f As Form1 = Nothing
