@@ -62,6 +62,8 @@ Public Class animator
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         ' creates AVI
+        ' The loop's DoEvents lets this button be clicked again; a second run would share cmin.
+        If creating_avi = True Then Exit Sub
 
         show_SUNtitle = show_sun_cb.Checked
         show_title = show_title_cb.Checked
@@ -238,6 +240,8 @@ Public Class animator
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         ' close dialog
+        ' Closing while frames are written stops the loop, which then closes the file.
+        creating_avi = False
         anim_autoFNm = autogen_rb.Checked
         anim_useMPL = use_wmp_rb.Checked
         Me.Close()

@@ -14,8 +14,7 @@ Public Class AviTests
         Return System.Text.Encoding.ASCII.GetString(d, ofs, 4)
     End Function
 
-    <Fact>
-    Public Sub Make_avi_writes_one_frame_per_time_step_of_the_map_size()
+    Private Shared Function avi_work_space() As String
         Dim wp As String = Path.Combine(Path.GetTempPath(), "h7_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(wp, "Active", "Animation"))
         system_work_path = wp
@@ -24,24 +23,57 @@ Public Class AviTests
         For k As Integer = 0 To 11          ' as the main window's start fills them
             months(k) = MonthName(k + 1) : months_dc(k) = 30
         Next
+        Return wp
+    End Function
+
+    ' 10 am to 2 pm in half minutes, then Create, with a click of the given button already
+    ' waiting for the frame loop's DoEvents.
+    Private Shared Sub create_with_click_waiting(an As animator, waiting As Button)
+        an.ts_st_combo.SelectedIndex = 7
+        an.ts_et_combo.SelectedIndex = 1
+        an.iv_et_combo.SelectedIndex = 1
+        an.BeginInvoke(New Action(AddressOf waiting.PerformClick))
+        an.Button1.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Make_avi_writes_one_frame_per_time_step_of_the_map_size()
+        Dim wp As String = avi_work_space()
         Dim an As animator = Nothing
         Dim u As New UiDriver()
         u.Run(Sub()
                   an = New animator()
                   an.Show()
-                  an.ts_st_combo.SelectedIndex = 7    ' 10 am
-                  an.ts_et_combo.SelectedIndex = 1    ' 2 pm
-                  an.iv_et_combo.SelectedIndex = 1    ' 0.5 minute
-                  an.Button1.PerformClick()
+                  ' Create clicked again while frames are written starts no second file.
+                  create_with_click_waiting(an, an.Button1)
               End Sub)
         Assert.Equal("481", an.pro_tt_lab.Text)
         Assert.Equal("ArbShad_21st_June.avi", Path.GetFileName(avi_LAST_filename))
+        Assert.False(File.Exists(Path.Combine(wp, "Active", "Animation", "ArbShad_21st_June_1.avi")))
         Dim d As Byte() = File.ReadAllBytes(Path.Combine(wp, "Active", "Animation", "ArbShad_21st_June.avi"))
         Assert.Equal("RIFF", tag(d, 0))
         Assert.Equal(d.Length - 8, i32(d, 4))
         Assert.Equal(481, i32(d, 48))
         Assert.Equal(m_bit.Width, i32(d, 64))
         Assert.Equal(m_bit.Height, i32(d, 68))
+        Directory.Delete(wp, True)
+    End Sub
+
+    <Fact>
+    Public Sub Closing_the_dialog_while_frames_are_written_stops_after_the_frame_and_closes_the_file()
+        Dim wp As String = avi_work_space()
+        Dim u As New UiDriver With {.OnForm = Function(f)
+                                                   create_with_click_waiting(DirectCast(f, animator), DirectCast(f, animator).Button2)
+                                                   Return True
+                                               End Function}
+        u.Run(Sub()
+                  Using an As New animator()
+                      an.ShowDialog()
+                  End Using
+              End Sub)
+        Dim d As Byte() = File.ReadAllBytes(avi_LAST_filename)
+        Assert.Equal(d.Length - 8, i32(d, 4))
+        Assert.Equal(1, i32(d, 48))
         Directory.Delete(wp, True)
     End Sub
 
