@@ -242,6 +242,21 @@ Public Class HelperTests
     End Sub
 
     <Fact>
+    Public Sub An_upright_rectangle_area_is_not_self_crossing_and_is_measured()
+        map_units_factor = 1000
+        chk_array("area", 1, -1, True)
+        Dim xy() As Double = {0, 0, 10000, 0, 10000, 5000, 0, 5000}
+        For i As Integer = 0 To 3
+            areas_pozz(i, 0, 0) = xy(2 * i) : areas_pozz(i, 1, 0) = xy(2 * i + 1)
+        Next
+        areas_pozz_count(0) = 4 : areas_builtt(0) = False : areas_countt = 1
+        update_area_statz()
+        areas_countt = 0
+        Assert.Equal(0, CInt(areas_legall(0)))
+        Assert.Equal(50.0, areas_areakk(0), 6)
+    End Sub
+
+    <Fact>
     Public Sub House_shadow_centre_is_read_with_y_negated()
         map_units_factor = 1
         ReDim houses_rebuild_widdy(0), houses_rebuild_hgtyy(0), houses_rebuild_centar(1, 0)
