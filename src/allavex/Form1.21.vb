@@ -43,11 +43,12 @@ Partial Public Class Form1
             map_units_factor = 1000 'for map meters
 
             ' The counts restart at zero, so imported rows, areas and points replace those already
-            ' held.
+            ' held, and no structure is kept.
             data_count = 0
 
-            areas_countt = 0
-            pt_count = 0
+            areas_countt = 0 : areas_current = -1 : areas_vertice_current = -1
+            pt_count = 0 : pt_current = -1
+            houses_count = 0 : houses_current = -1 : houses_vertice_current = -1
             chk_array("area", 10, -1, True)
             chk_array("pt", 10, -1, True)
 
@@ -440,7 +441,8 @@ Partial Public Class Form1
         changez_database = True
         edit_changes_mada = True
         backup_dbase()
-        update_cb_combo_linea(current_index)
+        ' Several rows make space for themselves, so the whole tree list is reloaded.
+        If copy_buff_count > 1 Then loadup_cb_combox() Else update_cb_combo_linea(current_index)
         set_to_reload_canopy_and_tree_data()
         set_to_reload_drawstak_display(True, True, True)
         unlock_it() : setup_sbarz() : disp_screens(True, True)

@@ -310,6 +310,7 @@ Public Class JobTests
         Assert.Equal("New Area", areas_namea(0))
         Assert.Equal(1, pt_count)
         Assert.Equal("New Point", pt_namea(0))
+        Assert.Equal(0, houses_count)
         Assert.True(map_bitmap_status)
         Assert.Equal(50.0, map_bitmap_scale_x)
     End Sub
@@ -682,6 +683,23 @@ Public Class JobTests
         Assert.Equal(5, data_count)
         Assert.Equal(field_of(1, "name"), field_of(4, "name"))
         Assert.Equal("0|", unpack_svr_mtypa & "|" & unpack_svr_xyz)
+    End Sub
+
+    <Fact>
+    Public Sub Row_menu_replace_by_several_copied_rows_lists_every_row()
+        Dim f As Form1 = Nothing
+        Dim ui As New UiDriver With {.Answer = Function(t) DialogResult.Yes}
+        ui.Run(Sub()
+                   f = demo_site()
+                   list_select_stat = True : list_select_start = 0 : list_select_end = 1
+                   click(f.CopyToolStripMenuItem)
+                   list_select_stat = False
+                   current_index = 3
+                   click(f.ReplaceToolStripMenuItem)
+               End Sub)
+        Assert.Equal(5, data_count)
+        Assert.Equal(5, f.cb_mode.Items.Count)
+        Assert.EndsWith("Ash", f.cb_mode.Items(4).ToString())
     End Sub
     <Fact>
     Public Sub Notes_keep_two_lines_in_one_stored_line_and_colour_the_note_button()
