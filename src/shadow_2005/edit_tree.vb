@@ -44,7 +44,9 @@ Class edit_tree
 
     Private Sub eb_ok_but_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eb_ok_but.Click
         ' Copies the working slot 0 back over the edited tree; the first argument is the
-        ' destination, as in load_data.
+        ' destination, as in load_data. While an input error shows, the fields after it were not
+        ' taken into slot 0, so nothing is copied.
+        If err_lab.Visible Then Exit Sub
         copy_tree(current_tree, 0)
         changes = True
 

@@ -247,8 +247,10 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub The_tree_editor_Reset_brings_back_the_trees_values()
+    Public Sub The_tree_editor_Reset_brings_back_the_trees_values_and_OK_takes_none_while_an_input_is_refused()
         Dim shown As String = Nothing
+        Dim crown As Integer = aycs(1, 0, 0)
+        Dim open As Boolean
         w.Dialog = Function(f)
                        Dim d = TryCast(f, edit_tree)
                        If d Is Nothing Then Return False
@@ -256,11 +258,17 @@ Public Class MainWindowTests
                        d.td_h.Text = "20"
                        MainWindow.Click(d.eb_rs_but)
                        shown = d.td_n.Text & ";" & d.td_h.Text
+                       d.lc_n.Text = "7.3"
+                       d.td_h.Text = "60"
+                       MainWindow.Click(d.eb_ok_but)
+                       open = d.Visible
                        MainWindow.Click(d.eb_ca_but)
                        Return True
                    End Function
         w.Run(Sub() w.Main.me_ect.PerformClick())
         Assert.Equal("New Tree;" & aythh(1) / 1000, shown)
+        Assert.True(open)
+        Assert.Equal(crown, aycs(1, 0, 0))
     End Sub
 
     <Fact>
