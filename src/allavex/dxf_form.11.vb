@@ -526,9 +526,13 @@ ByVal txx2 As Double, ByVal tyy2 As Double)
             mod_the_stat_array(0)
             ' The display pass runs with boun_boxx_markit set, between mod_the_stat_array(0) and
             ' (2). The flags and lipstat are cleared right after, so later redraws mark nothing.
+            ' The pass shows the whole box, so nothing inside it is left undrawn and unmarked.
             boun_boxx_markit = True
             boun_boxx_dspit = True
+            Dim vx As Double = pview_x, vy As Double = pview_y, vz As Double = pzoom_ratee
+            dsp_alls(boun_box_x1, boun_box_y1, boun_box_x2, boun_box_y2)
             disp_mapa_screen()
+            pview_x = vx : pview_y = vy : pzoom_ratee = vz
             mod_the_stat_array(2)
             boun_boxx_markit = False
             boun_boxx_dspit = False

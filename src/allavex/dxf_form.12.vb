@@ -60,10 +60,14 @@ daybefor:
         ReDim lipstat(lipoo_total)
         mod_the_stat_array(0)
         ' Both flags are True only for this single redraw, so the marking against the box happens
-        ' inside that draw pass, between the two mod_the_stat_array calls.
+        ' inside that draw pass, between the two mod_the_stat_array calls. Only what the pass draws
+        ' is marked, so it shows the whole box, and the view is put back after it.
         boun_boxx_markit = True
         boun_boxx_dspit = True
+        Dim vx As Double = pview_x, vy As Double = pview_y, vz As Double = pzoom_ratee
+        dsp_alls(boun_box_x1, boun_box_y1, boun_box_x2, boun_box_y2)
         disp_mapa_screen()
+        pview_x = vx : pview_y = vy : pzoom_ratee = vz
         mod_the_stat_array(4)
         boun_boxx_markit = False
         boun_boxx_dspit = False

@@ -980,6 +980,27 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Erase_outside_or_inside_a_box_round_the_whole_map_after_zooming_in_keeps_or_erases_all_of_it()
+        Dim p As String = temp_file(".dxf")
+        write_full_dxf(p)
+        Dim rep As New List(Of String)
+        with_map_form(Sub(d)
+                          answer_files(d.ofd, p, main_form().sfd, temp_file(".axm"))
+                          click(d.Button6)
+                          For Each erase_but As Button In {d.erase_os_but, d.erase_is_but}
+                              click(d.Button22) : click(d.Button21)
+                              click(d.db_but)
+                              mouse(d.spb, "Down", 1, 1) : mouse(d.spb, "Move", d.spb.Width - 2, d.spb.Height - 2) : mouse(d.spb, "Up", d.spb.Width - 2, d.spb.Height - 2)
+                              click(d.Button20) : click(d.Button20)
+                              Dim z As Double = pzoom_ratee
+                              click(erase_but)
+                              rep.Add(lipoo_total & "/" & (pzoom_ratee = z Or lipoo_total = 0))
+                          Next
+                      End Sub)
+        Assert.Equal({"20/True", "0/True"}, rep)
+    End Sub
+
+    <Fact>
     Public Sub Discarding_a_changed_map_for_a_failed_open_or_an_unload_asks_once_each()
         Dim p As String = temp_file(".dxf"), bad As String = temp_file(".dxf")
         write_full_dxf(p)
