@@ -233,8 +233,9 @@ Public Class JobTests
         Assert.Contains("AQ7viAtname,Chgt,", File.ReadAllText(system_work_path & "\System\axci_import_filters.asr"))
     End Sub
 
-    <Fact>
-    Public Sub AxciScape_import_added_to_the_database_keeps_its_records_area_point_and_structure()
+    ' The import dialog on axd_file over the demonstration file, with job on it once it shows.
+    ' Returns the records held before it.
+    Private Shared Function import_axd_on_demo(job As Action(Of import_axciscape, String)) As String()
         Dim p As String = axd_file()
         Dim held() As String = Nothing
         with_dialog(Function()
@@ -242,12 +243,18 @@ Public Class JobTests
                         held = data.Take(data_count).ToArray()
                         Return New import_axciscape With {.axciscape_filename = p}
                     End Function,
-                    Sub(ia)
-                        ia.ia_name_cb.Text = "tname"
-                        ia.ia_hgt_cb.Text = "hgt"
-                        ia.add_edb_cb.Checked = True
-                        click(ia.Button1)
-                    End Sub)
+                    Sub(ia) job(ia, p))
+        Return held
+    End Function
+
+    <Fact>
+    Public Sub AxciScape_import_added_to_the_database_keeps_its_records_area_point_and_structure()
+        Dim held() As String = import_axd_on_demo(Sub(ia, p)
+                                                      ia.ia_name_cb.Text = "tname"
+                                                      ia.ia_hgt_cb.Text = "hgt"
+                                                      ia.add_edb_cb.Checked = True
+                                                      click(ia.Button1)
+                                                  End Sub)
         Assert.Equal(6, data_count)
         Assert.Equal(held, data.Take(4).ToArray())
         Assert.Equal("1,1,1", areas_countt & "," & pt_count & "," & houses_count)
@@ -259,17 +266,10 @@ Public Class JobTests
 
     <Fact>
     Public Sub AxciScape_import_of_a_file_gone_since_the_dialog_opened_leaves_the_records_as_they_were()
-        Dim p As String = axd_file()
-        Dim held() As String = Nothing
-        with_dialog(Function()
-                        demo_site()
-                        held = data.Take(data_count).ToArray()
-                        Return New import_axciscape With {.axciscape_filename = p}
-                    End Function,
-                    Sub(ia)
-                        File.Delete(p)
-                        click(ia.Button1)
-                    End Sub)
+        Dim held() As String = import_axd_on_demo(Sub(ia, p)
+                                                      File.Delete(p)
+                                                      click(ia.Button1)
+                                                  End Sub)
         Assert.Equal(held, data.Take(data_count).ToArray())
     End Sub
 
