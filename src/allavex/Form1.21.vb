@@ -484,6 +484,8 @@ Partial Public Class Form1
             Next a
         End If
         data_count += spaceneeded
+        ' The per-tree drawing arrays follow data_count, as after add_anew_row.
+        setup_true_trace_canopy_arrayz()
     End Sub
 
     Private Sub do_delete_all_with_errors()

@@ -657,6 +657,7 @@ Public Class JobTests
                    click(f.CutToolStripMenuItem)
                    current_index = 3
                    click(f.PasteBelowToolStripMenuItem1)
+                   setup_display_arrayz()
                    click(f.MarkAllToolStripMenuItem)
                    current_index = 0
                    click(f.DisableToolStripMenuItem)
@@ -696,6 +697,7 @@ Public Class JobTests
                    list_select_stat = False
                    current_index = 3
                    click(f.ReplaceToolStripMenuItem)
+                   setup_display_arrayz()             ' as the map's next drawing does
                End Sub)
         Assert.Equal(5, data_count)
         Assert.Equal(5, f.cb_mode.Items.Count)
